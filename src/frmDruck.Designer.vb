@@ -1,0 +1,61 @@
+Partial Class frmDruck
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ddlSp17 As System.Windows.Forms.ComboBox
+    Friend WithEvents ddlSp16 As System.Windows.Forms.ComboBox
+    Friend WithEvents ddlSp15 As System.Windows.Forms.ComboBox
+    Friend WithEvents ddlSp28 As System.Windows.Forms.ComboBox
+    Friend WithEvents ddlSp27 As System.Windows.Forms.ComboBox
+    Friend WithEvents ddlSp26 As System.Windows.Forms.ComboBox
+    Friend WithEvents ddlSp25 As System.Windows.Forms.ComboBox
+    Friend WithEvents ddlSp24 As System.Windows.Forms.ComboBox
+    Friend WithEvents ddlSp23 As System.Windows.Forms.ComboBox
+    Friend WithEvents ddlSp01 As System.Windows.Forms.ComboBox
+    Friend WithEvents ddlSp02 As System.Windows.Forms.ComboBox
+    Friend WithEvents ddlSp22 As System.Windows.Forms.ComboBox
+
+    Friend WithEvents MyPrintPreviewDialog As System.Windows.Forms.PrintPreviewDialog
+    Friend WithEvents MyPrintForm As TMGDevelopment.Windows.Forms.PrintForm
+    Friend WithEvents ItemDatei As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemDrucken As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemBeenden As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemVorschau As System.Windows.Forms.MenuItem
+    Friend WithEvents MyPrintDialog As System.Windows.Forms.PrintDialog
+    Friend WithEvents ItemFormat As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemSeiteeinrichten As System.Windows.Forms.MenuItem
+    Friend WithEvents MyPageSetupDialog As System.Windows.Forms.PageSetupDialog
+    Friend WithEvents MenuItems As System.Windows.Forms.MainMenu
+    Friend WithEvents ItemSchriftart As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemSchriftfarbe As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemSchriftfarbeFeld As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemSchriftfarbeSpalte As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemSchriftfarbeFormular As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemSchriftartFeld As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemSchriftartSpalte As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemSchriftartFormular As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemLinienfarbe As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemLinienfarbeoberhalb As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemLinienfarbeSpalte As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemLinienfarbeFormular As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemLinienfarbeunterhalb As System.Windows.Forms.MenuItem
+    Friend WithEvents MyPanel As System.Windows.Forms.Panel
+    Friend WithEvents ItemInfo As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemMehrzeilig As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemMehrzeiligFeld As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemMehrzeiligSpalte As System.Windows.Forms.MenuItem
+    Friend WithEvents ItemMehrzeiligFormular As System.Windows.Forms.MenuItem
+    Friend WithEvents DataCon2 As System.Data.OleDb.OleDbConnection
+    Friend WithEvents DataCmd2 As System.Data.OleDb.OleDbCommand
+    Friend WithEvents MenuItemOpenFile As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemSave As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemLanguage As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemLanguage1 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemLanguage2 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemLanguage3 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemLanguage4 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemLanguage5 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemLanguage6 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemLanguage7 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemLanguage8 As System.Windows.Forms.MenuItem
+End Class
