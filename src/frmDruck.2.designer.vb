@@ -45,6 +45,7 @@ Partial Public Class frmDruck
         Me.ItemDatei = New System.Windows.Forms.MenuItem
         Me.MenuItemOpenFile = New System.Windows.Forms.MenuItem
         Me.MenuItemSave = New System.Windows.Forms.MenuItem
+        Me.MenuItemClose = New System.Windows.Forms.MenuItem
         Me.gm_MenuItemExport = New System.Windows.Forms.MenuItem
         Me.MenuItem1 = New System.Windows.Forms.MenuItem
         Me.ItemSeiteeinrichten = New System.Windows.Forms.MenuItem
@@ -409,7 +410,7 @@ Partial Public Class frmDruck
         'ItemDatei
         '
         Me.ItemDatei.Index = 0
-        Me.ItemDatei.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItemOpenFile, Me.MenuItemSave, Me.gm_MenuItemExport, Me.MenuItem1, Me.ItemSeiteeinrichten, Me.ItemVorschau, Me.ItemDrucken, Me.ItemBeenden})
+        Me.ItemDatei.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItemOpenFile, Me.MenuItemSave, Me.gm_MenuItemExport, Me.MenuItemClose, Me.MenuItem1, Me.ItemSeiteeinrichten, Me.ItemVorschau, Me.ItemDrucken, Me.ItemBeenden})
         Me.ItemDatei.Text = "Datei"
         '
         'MenuItemOpenFile
@@ -427,31 +428,36 @@ Partial Public Class frmDruck
         Me.gm_MenuItemExport.Index = 2
         Me.gm_MenuItemExport.Text = "Export"
         '
+        'MenuItemClose
+        '
+        Me.MenuItemClose.Index = 3
+        Me.MenuItemClose.Text = "Schliessen"
+        '
         'MenuItem1
         '
-        Me.MenuItem1.Index = 3
+        Me.MenuItem1.Index = 4
         Me.MenuItem1.Text = "-"
         '
         'ItemSeiteeinrichten
         '
-        Me.ItemSeiteeinrichten.Index = 4
+        Me.ItemSeiteeinrichten.Index = 5
         Me.ItemSeiteeinrichten.Text = "Seite einrichten"
         '
         'ItemVorschau
         '
-        Me.ItemVorschau.Index = 5
+        Me.ItemVorschau.Index = 6
         Me.ItemVorschau.Text = "Vorschau"
         '
         'ItemDrucken
         '
-        Me.ItemDrucken.Index = 6
+        Me.ItemDrucken.Index = 7
         Me.ItemDrucken.Shortcut = System.Windows.Forms.Shortcut.CtrlP
         Me.ItemDrucken.ShowShortcut = False
         Me.ItemDrucken.Text = "Drucken"
         '
         'ItemBeenden
         '
-        Me.ItemBeenden.Index = 7
+        Me.ItemBeenden.Index = 8
         Me.ItemBeenden.Text = "Beenden"
         '
         'ItemFormat

@@ -142,6 +142,11 @@ Partial Public Class frmDruck
                     MenuItemSave.Text = MenueItemsFromDB.GetString(2)
                 End If
 
+                If MenueItemsFromDB.IsDBNull(4) = True Then
+                Else
+                    MenuItemClose.Text = MenueItemsFromDB.GetString(4)
+                End If
+
                 If MenueItemsFromDB.IsDBNull(5) = True Then
                 Else
                     ItemSeiteeinrichten.Text = MenueItemsFromDB.GetString(5)
@@ -296,6 +301,12 @@ Partial Public Class frmDruck
 
                 Else
                     gm_ItemLinienfarbePage.Text = MenueItemsFromDB.GetString(37)
+                End If
+
+                If MenueItemsFromDB.IsDBNull(38) = True Then
+
+                Else
+                    gm_ItemMehrzeiligPage.Text = MenueItemsFromDB.GetString(38)
                 End If
 
                 If MenueItemsFromDB.IsDBNull(39) = True Then

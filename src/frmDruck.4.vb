@@ -1029,7 +1029,7 @@ Partial Public Class frmDruck
     ''' unsaved edits. Only Cancel in that question stops the clearing; a cancelled or failed save
     ''' still clears.
     ''' </summary>
-    Private Sub MenuItemClose_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItemClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemClose.Click
 
         'saveFileDialog - gm_MenuItemSave_Click -
         Dim dlgSave As SaveFileDialog = New SaveFileDialog()

@@ -49,6 +49,7 @@ Partial Class frmDruck
     Friend WithEvents MenuItemOpenFile As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItemSave As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItemClose As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItemLanguage As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItemLanguage1 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItemLanguage2 As System.Windows.Forms.MenuItem

@@ -163,7 +163,7 @@ Partial Public Class frmInfo
         Me.MinimizeBox = False
         Me.Name = "frmInfo"
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "Info"
         CType(Me.pbxInfo, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)

@@ -1,21 +1,82 @@
+' Stand-in for the PrintForm print component (TMGDevelopment.Windows.Forms), which no package
+' registry serves. It is a PrintDocument, with only the members the program calls, that prints its
+' BodyContainer as it looks on screen: the whole scrollable area, without the controls marked not
+' visible while printing and with the print-time back colours, scaled to fit the margin bounds of
+' the page (AutoFit Body) and centred horizontally (CenterStyle Horizontally).
+Imports System.ComponentModel
+Imports System.Drawing.Printing
+
 Namespace Global.TMGDevelopment.Windows.Forms
+
     Public Enum PageElement
         Body
     End Enum
+
     Public Enum CenterStyle
         Horizontally
     End Enum
+
     Public Class PrintForm
-        Inherits System.Drawing.Printing.PrintDocument
-        Public Sub New(ByVal container As System.ComponentModel.IContainer)
+        Inherits PrintDocument
+
+        Private ReadOnly m_hidden As New List(Of Control)
+        Private ReadOnly m_backColors As New Dictionary(Of Control, Color)
+
+        Public Sub New(ByVal container As IContainer)
             container.Add(Me)
         End Sub
-        Public Property BodyContainer As System.Windows.Forms.Control
+
+        Public Property BodyContainer As Control
         Public Property AutoFit As PageElement
         Public Property CenterStyle As CenterStyle
-        Public Sub SetVisibleWhilePrinting(ByVal ctrl As System.Windows.Forms.Control, ByVal visible As Boolean)
+
+        Public Sub SetVisibleWhilePrinting(ByVal control As Control, ByVal visible As Boolean)
+            If visible Then m_hidden.Remove(control) Else m_hidden.Add(control)
         End Sub
-        Public Sub SetBackColorWhilePrinting(ByVal ctrl As System.Windows.Forms.Control, ByVal color As System.Drawing.Color)
+
+        Public Sub SetBackColorWhilePrinting(ByVal control As Control, ByVal color As Color)
+            m_backColors(control) = color
         End Sub
+
+        Protected Overrides Sub OnPrintPage(ByVal e As PrintPageEventArgs)
+            MyBase.OnPrintPage(e)
+            Using body As Bitmap = DrawBody()
+                Dim bounds As Rectangle = e.MarginBounds
+                Dim scale As Double = Math.Min(bounds.Width / body.Width, bounds.Height / body.Height)
+                Dim width As Integer = CInt(body.Width * scale)
+                e.Graphics.DrawImage(body, bounds.Left + (bounds.Width - width) \ 2, bounds.Top, width, CInt(body.Height * scale))
+            End Using
+        End Sub
+
+        ' Each child is drawn where it stands in the unscrolled area, back to front.
+        Private Function DrawBody() As Bitmap
+            Dim origin As Point = CType(BodyContainer, ScrollableControl).AutoScrollPosition
+            Dim area As Size = BodyContainer.ClientSize
+            For Each child As Control In BodyContainer.Controls
+                area = New Size(Math.Max(area.Width, child.Right - origin.X), Math.Max(area.Height, child.Bottom - origin.Y))
+            Next
+            Dim body As New Bitmap(area.Width, area.Height)
+            Using g As Graphics = Graphics.FromImage(body)
+                g.Clear(BodyContainer.BackColor)
+                For index As Integer = BodyContainer.Controls.Count - 1 To 0 Step -1
+                    Dim child As Control = BodyContainer.Controls(index)
+                    If Not child.Visible OrElse m_hidden.Contains(child) OrElse child.Width = 0 OrElse child.Height = 0 Then Continue For
+                    Dim backColor As Color = child.BackColor
+                    If m_backColors.ContainsKey(child) Then child.BackColor = m_backColors(child)
+                    Dim place As New Rectangle(child.Left - origin.X, child.Top - origin.Y, child.Width, child.Height)
+                    Using image As New Bitmap(child.Width, child.Height)
+                        child.DrawToBitmap(image, New Rectangle(Point.Empty, child.Size))
+                        g.DrawImage(image, place.Location)
+                    End Using
+                    ' Mono leaves a label's border out of DrawToBitmap.
+                    If TypeOf child Is Label AndAlso CType(child, Label).BorderStyle <> BorderStyle.None Then
+                        g.DrawRectangle(Pens.Black, place.Left, place.Top, place.Width - 1, place.Height - 1)
+                    End If
+                    If m_backColors.ContainsKey(child) Then child.BackColor = backColor
+                Next
+            End Using
+            Return body
+        End Function
     End Class
+
 End Namespace
