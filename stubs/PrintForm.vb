@@ -48,14 +48,10 @@ Namespace Global.TMGDevelopment.Windows.Forms
             End Using
         End Sub
 
-        ' Each child is drawn where it stands in the unscrolled area, back to front.
+        ' The whole scrollable area; each child is drawn where it stands in it, back to front.
         Private Function DrawBody() As Bitmap
             Dim origin As Point = CType(BodyContainer, ScrollableControl).AutoScrollPosition
-            Dim area As Size = BodyContainer.ClientSize
-            For Each child As Control In BodyContainer.Controls
-                area = New Size(Math.Max(area.Width, child.Right - origin.X), Math.Max(area.Height, child.Bottom - origin.Y))
-            Next
-            Dim body As New Bitmap(area.Width, area.Height)
+            Dim body As New Bitmap(BodyContainer.DisplayRectangle.Width, BodyContainer.DisplayRectangle.Height)
             Using g As Graphics = Graphics.FromImage(body)
                 g.Clear(BodyContainer.BackColor)
                 For index As Integer = BodyContainer.Controls.Count - 1 To 0 Step -1

@@ -14,7 +14,9 @@ Public Class Desktop
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "NorveNo-" & Guid.NewGuid().ToString("N"))
     Public Start As frmStart
     Public Editor As frmDruck
-    Private ReadOnly m_timers As New List(Of Windows.Forms.Timer)
+    Private ReadOnly m_replies As New Queue(Of Action)
+    Private ReadOnly m_answered As New List(Of Form)
+    Private m_timer As Windows.Forms.Timer
 
     Public Sub New()
         Directory.CreateDirectory(Folder)
@@ -65,24 +67,30 @@ Public Class Desktop
     End Sub
 
     ''' <summary>
-    ''' Answers the next form that matches while a modal call runs: reply gets the form and closes
-    ''' it. Returns the list that records each form answered.
+    ''' Answers, in turn, the forms that match while a modal call runs: reply gets the form and
+    ''' closes it. Returns the list that records the form answered.
     ''' </summary>
     Public Function Answer(ByVal match As Func(Of Form, Boolean), ByVal reply As Action(Of Form)) As List(Of Form)
         Dim answered As New List(Of Form)
-        Dim timer As New Windows.Forms.Timer With {.Interval = 100}
-        AddHandler timer.Tick, Sub()
-                                   For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                       If open.Visible AndAlso Not answered.Contains(open) AndAlso match(open) Then
-                                           timer.Stop()
-                                           answered.Add(open)
-                                           reply(open)
-                                           Return
-                                       End If
-                                   Next
-                               End Sub
-        m_timers.Add(timer)
-        timer.Start()
+        m_replies.Enqueue(Sub()
+                              For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                  If open.Visible AndAlso Not m_answered.Contains(open) AndAlso match(open) Then
+                                      m_replies.Dequeue()
+                                      m_answered.Add(open)
+                                      AddHandler open.VisibleChanged, Sub() If Not open.Visible Then m_answered.Remove(open)
+                                      answered.Add(open)
+                                      reply(open)
+                                      Return
+                                  End If
+                              Next
+                          End Sub)
+        If m_timer Is Nothing Then
+            m_timer = New Windows.Forms.Timer With {.Interval = 100}
+            AddHandler m_timer.Tick, Sub()
+                                         If m_replies.Count > 0 Then m_replies.Peek()()
+                                     End Sub
+            m_timer.Start()
+        End If
         Return answered
     End Function
 
@@ -163,15 +171,14 @@ Public Class Desktop
 
     ''' <summary>Closes what is still open, saying No to the question about saving.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        m_replies.Clear()
         If Editor IsNot Nothing AndAlso Not Editor.IsDisposed Then
             AnswerMessage("No")
             Editor.Close()
         End If
         If Start IsNot Nothing AndAlso Not Start.IsDisposed Then Start.Close()
         Application.DoEvents()
-        For Each timer As Windows.Forms.Timer In m_timers
-            timer.Dispose()
-        Next
+        If m_timer IsNot Nothing Then m_timer.Dispose()
         Directory.SetCurrentDirectory(Path.GetTempPath())
     End Sub
 End Class
