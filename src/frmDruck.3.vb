@@ -22,7 +22,7 @@ Partial Public Class frmDruck
                     ' four characters plus "_". The match uses ActiveControl, not ddlAuswahl, so
                     ' the picker must have focus when this runs.
                     If Mid(vommControl.Name, 4, 5) = Mid(ActiveControl.Name, 4, 4) & "_" Then
-                        System.Windows.Forms.Form.ActiveForm.Controls.Remove(vommControl)
+                        Me.Controls.Remove(vommControl)
                         If CompilationConfiguration = "debug" Then gm_logFile.WriteLine(" Removed from the ActiveForm&database: " & vommControl.Name.ToString)
                         bool_deleted = False
                         Exit For
@@ -66,7 +66,7 @@ Partial Public Class frmDruck
             ' a changed collection. Nothing is deleted from the database here.
             For Each vommControl In Me.Controls
                 If Mid(vommControl.Name, 4, 5) = Mid(ActiveControl.Name, 4, 4) & "_" Then
-                    System.Windows.Forms.Form.ActiveForm.Controls.Remove(vommControl)
+                    Me.Controls.Remove(vommControl)
                     gm_logFile.WriteLine(" Removed from the ActiveForm : " & vommControl.Name.ToString)
                     bool_deleted = False
                     Exit For
@@ -187,7 +187,7 @@ Partial Public Class frmDruck
                 .BorderStyle = BorderStyle.None
             End If
         End With
-        System.Windows.Forms.Form.ActiveForm.Controls.Add(lbl_border_lt)
+        Me.Controls.Add(lbl_border_lt)
         If CompilationConfiguration = "debug" Then gm_logFile.WriteLine("border_lt : " & lbl_border_lt.Name)
 
 
@@ -206,7 +206,7 @@ Partial Public Class frmDruck
                 .BorderStyle = BorderStyle.None
             End If
         End With
-        System.Windows.Forms.Form.ActiveForm.Controls.Add(lbl_border_rt)
+        Me.Controls.Add(lbl_border_rt)
         If CompilationConfiguration = "debug" Then gm_logFile.WriteLine("border_rt : " & lbl_border_rt.Name)
 
         'Suchen der Sprache und der Position des ScreenLabels
@@ -241,7 +241,7 @@ Partial Public Class frmDruck
                     .BackColor = Color.Black
 
                 End With
-                System.Windows.Forms.Form.ActiveForm.Controls.Add(lbl_line)
+                Me.Controls.Add(lbl_line)
                 lbl_line.BringToFront()
 
                 ' This holds tblModultyp.iidLanguage and is joined into the next query's text. If
@@ -356,7 +356,7 @@ Partial Public Class frmDruck
                 .BackColor = Color.White
 
             End With
-            System.Windows.Forms.Form.ActiveForm.Controls.Add(text_Feldinhalt)
+            Me.Controls.Add(text_Feldinhalt)
             ' The handler is attached after .Text is set, so filling in the template text does not
             ' raise TextChanged.
             AddHandler text_Feldinhalt.TextChanged, AddressOf txt_TextChanged
@@ -386,7 +386,7 @@ Partial Public Class frmDruck
                 .BackColor = Color.Black
 
             End With
-            System.Windows.Forms.Form.ActiveForm.Controls.Add(lbl_line)
+            Me.Controls.Add(lbl_line)
             lbl_line.BringToFront()
 
             If CompilationConfiguration = "debug" Then gm_logFile.WriteLine("line      : " & lbl_line.Name)

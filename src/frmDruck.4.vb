@@ -313,7 +313,7 @@ Partial Public Class frmDruck
                     End With
 
                     'adding the label to the form
-                    System.Windows.Forms.Form.ActiveForm.Controls.Add(reBorderLT)
+                    Me.Controls.Add(reBorderLT)
                     ' Logging is on only when the configuration string is exactly "debug",
                     ' compared case-sensitively.
                     If CompilationConfiguration = "debug" Then
@@ -337,7 +337,7 @@ Partial Public Class frmDruck
                     End With
 
                     'adding the label to the form
-                    System.Windows.Forms.Form.ActiveForm.Controls.Add(reBorderRT)
+                    Me.Controls.Add(reBorderRT)
                     If CompilationConfiguration = "debug" Then
                         gm_logFile.WriteLine("border_rt : " + reBorderRT.Name)
                     End If
@@ -361,7 +361,7 @@ Partial Public Class frmDruck
                     End With
 
                     'adding the label to the form
-                    System.Windows.Forms.Form.ActiveForm.Controls.Add(reLabel)
+                    Me.Controls.Add(reLabel)
                     reLabel.BringToFront()
                     If CompilationConfiguration = "debug" Then
                         gm_logFile.WriteLine("reLabel   : " + reLabel.Name)
@@ -419,7 +419,7 @@ Partial Public Class frmDruck
                 End With
 
                 'adding the textbox to the form
-                System.Windows.Forms.Form.ActiveForm.Controls.Add(reTextBox)
+                Me.Controls.Add(reTextBox)
 
 
                 'Add the event handler for the control
@@ -453,7 +453,7 @@ Partial Public Class frmDruck
                 End With
 
                 'adding the label to the form
-                System.Windows.Forms.Form.ActiveForm.Controls.Add(reLabel2)
+                Me.Controls.Add(reLabel2)
                 reLabel2.BringToFront()
                 If CompilationConfiguration = "debug" Then
                     gm_logFile.WriteLine("reLabel2  : " + reLabel2.Name)
