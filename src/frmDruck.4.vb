@@ -77,9 +77,9 @@ Partial Public Class frmDruck
         'setting the factor for the label creation
         Dim TOwnedLabel As Double
 
-        ' The Double offset is rounded to an Integer here, and the same left value is used for
-        ' every field of the slot.
-        Dim linksoben_LTOffset As Integer = Left_offset
+        ' The combo box's left edge, where the form has it now (scrolled or scaled), is used for
+        ' every field of the slot, as in add_NewControl.
+        Dim linksoben_LTOffset As Integer = ddlAuswahl.Left
 
         '##########################################
 

@@ -141,6 +141,7 @@ Public Class EditorTests
             editor.MenuItemOpenFile.PerformClick()
             Desktop.Pump(Function() Form.ActiveForm Is editor)
             Assert.Equal("Input module 8DI", editor.ddlSp01.Text)
+            Assert.All(desktop.Strip("txtSp01"), Sub(c) Assert.Equal(editor.ddlSp01.Left, c.Left))
             Assert.Equal("pump", desktop.Strip("txtSp01")(2).Text)
             Assert.Equal("S-LabelCreator (DB - " & saved & ")", editor.Text)
         End Using
