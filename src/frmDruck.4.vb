@@ -885,6 +885,7 @@ Partial Public Class frmDruck
         Else
             'check to define the right file
             If dlgOpen.ShowDialog() = DialogResult.OK Then
+                Dim str_lastTargetName As String = gm_str_fileTargetName
                 gm_str_fileTargetName = dlgOpen.FileName
 
                 'keep the working file as dummy
@@ -966,6 +967,7 @@ Partial Public Class frmDruck
                 Else
                     'Copy the dummy to the working file - if the db which should be opend was not the right one
                     System.IO.File.Copy(gm_str_DummyNameWithPath, gm_str_fileWorkingName, True)
+                    gm_str_fileTargetName = str_lastTargetName
                 End If
 
             End If

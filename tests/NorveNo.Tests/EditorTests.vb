@@ -153,17 +153,24 @@ Public Class EditorTests
             Dim editor As frmDruck = desktop.OpenEditor()
             desktop.Pick(editor.ddlSp01, "Input module 8DI")
             File.WriteAllText(Path.Combine(desktop.Folder, "other.mdb"), "no database")
+            Dim saved As String = Path.Combine(desktop.Folder, "saved.mdb")
             Dim messages As New List(Of String)
-            For Each refused As String In {"SLCDB.mdb", "other.mdb"}
-                desktop.AnswerMessage("No")
+            For Each refused As String In {"other.mdb", "SLCDB.mdb"}
+                ' The work is saved before the first file is picked; after that Save asks no more.
+                desktop.AnswerMessage(If(refused = "other.mdb", "Yes", "No"))
+                If refused = "other.mdb" Then desktop.AnswerFile(saved)
                 desktop.AnswerFile(Path.Combine(desktop.Folder, refused))
                 Dim refusal As List(Of String) = desktop.AnswerMessage("OK")
                 editor.MenuItemOpenFile.PerformClick()
                 messages.AddRange(refusal)
             Next
-            Assert.Equal({"This file is the DB with the fieldattributes !", "Wrong DB-Type !"}, messages)
+            Assert.Equal({"Wrong DB-Type !", "This file is the DB with the fieldattributes !"}, messages)
             Assert.Equal(7L, desktop.Value(Work, "SELECT COUNT(*) FROM tblFeldinhalt"))
             Assert.Equal(7, desktop.Strip("txtSp01").Count)
+
+            editor.MenuItemSave.PerformClick()
+            Assert.Equal("S-LabelCreator (DB - " & saved & ")", editor.Text)
+            Assert.Equal(2L, desktop.Value("SLCDB.mdb", "SELECT COUNT(*) FROM tblLanguage"))
         End Using
     End Sub
 
