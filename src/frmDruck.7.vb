@@ -125,26 +125,31 @@ Partial Public Class frmDruck
 
             ' Only direct children of the form are visited; controls inside panels or group
             ' boxes keep their border.
-            For Each _CurrentControlObj In Controls
+            ' A copy of Controls is walked, since SendToBack moves a label to its end.
+            For Each _CurrentControlObj In New ArrayList(Controls)
                 ' Mid returns the whole name when it is shorter than three characters, so
                 ' short names are compared as they stand rather than raising an error.
                 If Mid(_CurrentControlObj.Name, 1, 3) = "bor" Then
                     _CurrentControlObj.BorderStyle = BorderStyle.None
+                    _CurrentControlObj.SendToBack()
                 End If
                 If Mid(_CurrentControlObj.Name, 1, 3) = "bol" Then
                     _CurrentControlObj.BorderStyle = BorderStyle.None
+                    _CurrentControlObj.SendToBack()
                 End If
             Next
 
         Else
             ItemRand.Checked = True
 
-            For Each _CurrentControlObj2 In Controls
+            For Each _CurrentControlObj2 In New ArrayList(Controls)
                 If Mid(_CurrentControlObj2.Name, 1, 3) = "bor" Then
                     _CurrentControlObj2.BorderStyle = BorderStyle.FixedSingle
+                    _CurrentControlObj2.SendToBack()
                 End If
                 If Mid(_CurrentControlObj2.Name, 1, 3) = "bol" Then
                     _CurrentControlObj2.BorderStyle = BorderStyle.FixedSingle
+                    _CurrentControlObj2.SendToBack()
                 End If
             Next
 

@@ -118,8 +118,19 @@ Public Class EditorTests
 
             editor.ItemRand.PerformClick()
             Assert.True(editor.ItemRand.Checked)
-            Assert.Equal(BorderStyle.FixedSingle, CType(desktop.Strip("bolSp01")(0), Label).BorderStyle)
+            Assert.All(desktop.Strip("bolSp01").Concat(desktop.Strip("borSp01")), Sub(c) Assert.Equal(BorderStyle.FixedSingle, CType(c, Label).BorderStyle))
             Assert.Equal({1L, 28L}, {desktop.Value(Work, "SELECT Rand FROM tblInfo"), desktop.Value(Work, "SELECT SUM(binaer_Rand) FROM tblSlot")})
+
+            ' The field's text stays on the screen in front of the border boxes.
+            Dim field As Control = desktop.Strip("txtSp01")(2)
+            Dim place As Rectangle = field.RectangleToScreen(field.ClientRectangle)
+            place.Inflate(-2, -2)
+            Using screen As New Bitmap(place.Width, place.Height), shot As Graphics = Graphics.FromImage(screen)
+                Desktop.Pump(Function()
+                                 shot.CopyFromScreen(place.Location, Point.Empty, place.Size)
+                                 Return Enumerable.Range(0, place.Width * place.Height).Any(Function(i) screen.GetPixel(i Mod place.Width, i \ place.Width).GetBrightness() < 0.5)
+                             End Function)
+            End Using
         End Using
     End Sub
 
