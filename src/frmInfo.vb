@@ -80,12 +80,12 @@ Partial Public Class frmInfo
 
     Private Sub lblInfo6_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblInfo6.LinkClicked
         ' Start the link to the Internet
-        System.Diagnostics.Process.Start("www.vendor.example")
+        System.Diagnostics.Process.Start("xdg-open", "http://www.vendor.example")
     End Sub
 
     Private Sub lblInfo7_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblInfo7.LinkClicked
         ' Start the link to the Internet
-        System.Diagnostics.Process.Start("mailto:support@vendor.example")
+        System.Diagnostics.Process.Start("xdg-open", "mailto:support@vendor.example")
     End Sub
 
 

@@ -58,4 +58,27 @@ Public Class StartTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub InfoHandsItsLinksToTheDesktopsOpener()
+        Using desktop As New Desktop
+            Dim editor As frmDruck = desktop.OpenEditor()
+            ' xdg-open hands an address to $BROWSER where no desktop handler is set.
+            Dim opened As String = Path.Combine(desktop.Folder, "opened.txt")
+            Dim recorder As String = Path.Combine(desktop.Folder, "recorder.sh")
+            File.WriteAllText(recorder, "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & opened & """" & vbLf)
+            Process.Start("chmod", "+x """ & recorder & """").WaitForExit()
+            Environment.SetEnvironmentVariable("BROWSER", recorder)
+            desktop.Answer(Function(f) TypeOf f Is frmInfo, Sub(f)
+                                                                 For Each link As LinkLabel In {CType(f, frmInfo).lblInfo6, CType(f, frmInfo).lblInfo7}
+                                                                     GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
+                                                                 Next
+                                                                 CType(f, frmInfo).cmdSchliessen.PerformClick()
+                                                             End Sub)
+            editor.ItemInfo.PerformClick()
+            Desktop.Pump(Function() File.Exists(opened) AndAlso File.ReadAllLines(opened).Length = 2)
+            Assert.Equal({"http://www.vendor.example", "mailto:support@vendor.example"}, File.ReadAllLines(opened).OrderBy(Function(l) l))
+            Assert.True(editor.Visible)
+        End Using
+    End Sub
+
 End Class
