@@ -38,6 +38,14 @@ Namespace Global.TMGDevelopment.Windows.Forms
             m_backColors(control) = color
         End Sub
 
+        ' The editor's print goes to the printer. Mono's print preview keeps a
+        ' PrintControllerWithStatusDialog that it finds in PrintController and leaves its own there;
+        ' the standard controller leaves the preview free to put in its own.
+        Public Shadows Sub Print()
+            PrintController = New StandardPrintController
+            MyBase.Print()
+        End Sub
+
         Protected Overrides Sub OnPrintPage(ByVal e As PrintPageEventArgs)
             MyBase.OnPrintPage(e)
             Using body As Bitmap = DrawBody()
@@ -52,6 +60,10 @@ Namespace Global.TMGDevelopment.Windows.Forms
         Private Function DrawBody() As Bitmap
             Dim origin As Point = CType(BodyContainer, ScrollableControl).AutoScrollPosition
             Dim body As New Bitmap(BodyContainer.DisplayRectangle.Width, BodyContainer.DisplayRectangle.Height)
+            ' Mono disables the editor while a modal dialog (the preview) is open, and draws its fields
+            ' greyed then: they are drawn as they look outside the dialog.
+            Dim enabled As Boolean = BodyContainer.Enabled
+            BodyContainer.Enabled = True
             Using g As Graphics = Graphics.FromImage(body)
                 g.Clear(BodyContainer.BackColor)
                 For index As Integer = BodyContainer.Controls.Count - 1 To 0 Step -1
@@ -71,6 +83,7 @@ Namespace Global.TMGDevelopment.Windows.Forms
                     If m_backColors.ContainsKey(child) Then child.BackColor = backColor
                 Next
             End Using
+            BodyContainer.Enabled = enabled
             Return body
         End Function
     End Class
