@@ -710,7 +710,7 @@ Partial Public Class frmDruck
         ' line is outside both Try blocks, so the exception reaches the caller.
         int_position = (28) * (gm_int_page - 1) + Integer.Parse(ddlAuswahl.Name.Substring(5))
 
-        DataCmd2.CommandText = "UPDATE tblSlot SET str_Modultyp = '" + Replace(ddlAuswahl.Text, "'", "''") + "' , double_Offset = " + CStr(dbl_Offset) + " , lint_AuswahlLeft = " + CStr(int_Left) + " , str_AuswahlName = '" + Replace(str_AuswahlName, "'", "''") + "' WHERE tblSlot.longint_Position = " + CStr(int_position) + ""
+        DataCmd2.CommandText = "UPDATE tblSlot SET str_Modultyp = '" + Replace(ddlAuswahl.Text, "'", "''") + "' , double_Offset = " + dbl_Offset.ToString(System.Globalization.CultureInfo.InvariantCulture) + " , lint_AuswahlLeft = " + CStr(int_Left) + " , str_AuswahlName = '" + Replace(str_AuswahlName, "'", "''") + "' WHERE tblSlot.longint_Position = " + CStr(int_position) + ""
 
         Try
             DataCon2.Open()

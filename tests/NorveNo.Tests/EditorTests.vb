@@ -30,22 +30,30 @@ Public Class EditorTests
 
     <Fact>
     Public Sub PickingAModuleTypeDrawsItsNumberedStripAndStoresIt()
-        Using desktop As New Desktop
-            Dim editor As frmDruck = desktop.OpenEditor()
-            desktop.Pick(editor.ddlSp10, "Input module 8DI")
-            Dim strip As List(Of Control) = desktop.Strip("txtSp10")
-            Assert.Equal({"8DI", "Slot 9", "I 144", "I 145", "I 146", "I 147", "Note"}, strip.Select(Function(c) c.Text))
-            Assert.Equal({False, True, True}, strip.Take(3).Select(Function(c) c.Enabled))
-            Assert.Equal(8, desktop.Strip("lblSp10").Count)
-            Assert.Single(desktop.Strip("bolSp10"))
-            Assert.Equal("Input module 8DI", desktop.Value(Work, "SELECT str_Modultyp FROM tblSlot WHERE longint_Position = 10"))
-            Assert.Equal(7L, desktop.Value(Work, "SELECT COUNT(*) FROM tblFeldinhalt WHERE iidSlot = 10"))
+        Dim culture As Globalization.CultureInfo = Globalization.CultureInfo.CurrentCulture
+        ' A culture with a decimal comma and an offset with a fraction.
+        Globalization.CultureInfo.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Using desktop As New Desktop
+                desktop.Execute("SLCDB.mdb", "UPDATE tblModultyp SET double_Offset = 2.5")
+                Dim editor As frmDruck = desktop.OpenEditor()
+                desktop.Pick(editor.ddlSp10, "Input module 8DI")
+                Dim strip As List(Of Control) = desktop.Strip("txtSp10")
+                Assert.Equal({"8DI", "Slot 9", "I 144", "I 145", "I 146", "I 147", "Note"}, strip.Select(Function(c) c.Text))
+                Assert.Equal({False, True, True}, strip.Take(3).Select(Function(c) c.Enabled))
+                Assert.Equal(8, desktop.Strip("lblSp10").Count)
+                Assert.Single(desktop.Strip("bolSp10"))
+                Assert.Equal({"Input module 8DI", 2.5}, desktop.Rows(Work, "SELECT str_Modultyp, double_Offset FROM tblSlot WHERE longint_Position = 10").Single())
+                Assert.Equal(7L, desktop.Value(Work, "SELECT COUNT(*) FROM tblFeldinhalt WHERE iidSlot = 10"))
 
-            desktop.Pick(editor.ddlSp10, "Output module 8DO")
-            Assert.Equal({"8DO", "Slot 9", "O 144", "O 145", "Note"}, desktop.Strip("txtSp10").Select(Function(c) c.Text))
-            Assert.Single(desktop.Strip("bolSp10"))
-            Assert.Equal({"8DO", "Slot 9", "O 144", "O 145", "Note"}, desktop.Rows(Work, "SELECT str_Feldinhalt FROM tblFeldinhalt WHERE iidSlot = 10 ORDER BY double_Zeilenposition").Select(Function(r) r(0)))
-        End Using
+                desktop.Pick(editor.ddlSp10, "Output module 8DO")
+                Assert.Equal({"8DO", "Slot 9", "O 144", "O 145", "Note"}, desktop.Strip("txtSp10").Select(Function(c) c.Text))
+                Assert.Single(desktop.Strip("bolSp10"))
+                Assert.Equal({"8DO", "Slot 9", "O 144", "O 145", "Note"}, desktop.Rows(Work, "SELECT str_Feldinhalt FROM tblFeldinhalt WHERE iidSlot = 10 ORDER BY double_Zeilenposition").Select(Function(r) r(0)))
+            End Using
+        Finally
+            Globalization.CultureInfo.CurrentCulture = culture
+        End Try
     End Sub
 
     <Fact>
