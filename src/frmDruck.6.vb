@@ -39,10 +39,10 @@ Partial Public Class frmDruck
                     'UPDATE DB
                     Try
                         ' CInt strips the leading zero ("05" becomes "5") so the value compares as
-                        ' a number. The row written is the active field's own row, while the label
-                        ' recoloured belongs to the row above.
+                        ' a number. A row stores the colour of the line below it, so the row written
+                        ' is the row above the active field's, two positions back.
                         str_zeilenpositionOben = CInt(str_zeilenpositionOben).ToString
-                        DataCmd2.CommandText = "UPDATE tblFeldinhalt SET byte_LinienFarbeR = " & Red & " , byte_LinienFarbeG = " & Green & ", byte_LinienFarbeB = " & Blue & " WHERE iidSlot = " & int_primaryKey & " AND double_Zeilenposition = " & str_zeilenpositionOben & ""
+                        DataCmd2.CommandText = "UPDATE tblFeldinhalt SET byte_LinienFarbeR = " & Red & " , byte_LinienFarbeG = " & Green & ", byte_LinienFarbeB = " & Blue & " WHERE iidSlot = " & int_primaryKey & " AND double_Zeilenposition = " & CInt(str_zeilenpositionOben) - 2 & ""
                         ' The shared connection must be closed on both paths, or the next Open on
                         ' DataCon2 fails because it is already open.
                         DataCon2.Open()

@@ -98,15 +98,18 @@ Public Class EditorTests
     End Sub
 
     <Fact>
-    Public Sub LineColoursAboveAFieldAndOfThePageAreShownAndStored()
+    Public Sub LineColoursAboveAndBelowAFieldAndOfThePageAreShownAndStored()
         Using desktop As New Desktop
             Dim editor As frmDruck = desktop.OpenEditor()
             desktop.Pick(editor.ddlSp01, "Input module 8DI")
             Focused(desktop, "txtSp01", 2)
             desktop.AnswerDialog(Of ColorDialog)(Sub(d) d.Color = Color.Blue)
             editor.ItemLinienfarbeoberhalb.PerformClick()
-            Assert.Equal(Color.Blue.ToArgb(), desktop.Strip("lblSp01_05")(0).BackColor.ToArgb())
-            Assert.Equal(255L, desktop.Value(Work, "SELECT byte_LinienFarbeB FROM tblFeldinhalt WHERE iidSlot = 1 AND double_Zeilenposition = 6"))
+            desktop.AnswerDialog(Of ColorDialog)(Sub(d) d.Color = Color.Red)
+            editor.ItemLinienfarbeunterhalb.PerformClick()
+            Assert.Equal({Color.Blue.ToArgb(), Color.Red.ToArgb()}, {desktop.Strip("lblSp01_05")(0).BackColor.ToArgb(), desktop.Strip("lblSp01_07")(0).BackColor.ToArgb()})
+            ' A row keeps the colour of the line below it, as a reopened strip draws it.
+            Assert.Equal({New Object() {4.0, 0L, 0L, 255L}, New Object() {6.0, 255L, 0L, 0L}}, desktop.Rows(Work, "SELECT double_Zeilenposition, byte_LinienFarbeR, byte_LinienFarbeG, byte_LinienFarbeB FROM tblFeldinhalt WHERE iidSlot = 1 AND byte_LinienFarbeR IS NOT NULL ORDER BY 1"))
 
             desktop.AnswerDialog(Of ColorDialog)(Sub(d) d.Color = Color.Lime)
             editor.gm_ItemLinienfarbePage.PerformClick()
