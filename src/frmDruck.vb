@@ -76,8 +76,9 @@ Partial Public Class frmDruck
         Dim str_uniqueFileName As String
         str_uniqueFileName = ""
         bool_LoopControl = True
-        ' Tries logFile_000.txt, logFile_001.txt and so on until one opens. A name that fails to
-        ' open, for example because another process holds it, moves on to the next number.
+        ' Tries logFile_000.txt, logFile_001.txt and so on up to logFile_999.txt until one opens.
+        ' A name that fails to open, for example because another process holds it, moves on to the
+        ' next number. If none opens, the program runs without a log.
         While bool_LoopControl
             'print-logging file
             str_uniqueFileName = The_Int16_NumberOfTries.ToString.PadLeft(3, "0"c)
@@ -89,6 +90,10 @@ Partial Public Class frmDruck
                 gm_logFile.WriteLine("This is the S-LabelCreator logging file from the : " & System.DateTime.UtcNow.ToString)
             Catch ex As Exception
                 The_Int16_NumberOfTries = CShort(The_Int16_NumberOfTries + 1)
+                If The_Int16_NumberOfTries > 999 Then
+                    gm_logFile = System.IO.StreamWriter.Null
+                    Exit While
+                End If
                 Continue While
             End Try
             Exit While

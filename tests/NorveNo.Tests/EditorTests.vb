@@ -16,6 +16,15 @@ Public Class EditorTests
             Assert.Equal("File", editor.ItemDatei.Text)
             Assert.Equal(":", desktop.Start.g_str_Separator)
         End Using
+
+        ' Where none of the log names opens, the editor still starts, without a log.
+        Using desktop As New Desktop
+            For number As Integer = 0 To 999
+                Directory.CreateDirectory(Path.Combine(desktop.Folder, "logFile_" & number.ToString("000") & ".txt"))
+            Next
+            Assert.EndsWith("work_999.tmp)", desktop.OpenEditor().Text)
+            Assert.Equal(3, desktop.Editor.ddlSp28.Items.Count)
+        End Using
     End Sub
 
     <Fact>
