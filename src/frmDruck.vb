@@ -205,6 +205,7 @@ Partial Public Class frmDruck
     Private Sub frmDruck_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
         Dim SaveFileDialog As New System.Windows.Forms.SaveFileDialog
         Dim int_test As Integer
+        Dim bool_saveFailed As Boolean = False
         SaveFileDialog.Filter = "Microsoft Access Database (*.mdb)|*.mdb"
         SaveFileDialog.FilterIndex = 1
         SaveFileDialog.RestoreDirectory = True
@@ -214,8 +215,8 @@ Partial Public Class frmDruck
             ' 6 is the value MsgBox returns for Yes.
             If (int_test = 6) Then
                 Try
-                    ' If the dialog is cancelled or the copy fails, nothing is saved and the
-                    ' working copy is still deleted below, so the changes are gone.
+                    ' If the dialog is cancelled, nothing is saved and the working copy is still
+                    ' deleted below. If the copy fails, the working copy is kept and named.
                     If SaveFileDialog.ShowDialog() = DialogResult.OK Then
                         gm_str_fileTargetName = SaveFileDialog.FileName
                         System.IO.File.Copy(gm_str_fileWorkingName, gm_str_fileTargetName, True)
@@ -224,13 +225,15 @@ Partial Public Class frmDruck
                     End If
                 Catch ex As Exception
                     gm_logFile.WriteLine(System.DateTime.UtcNow.ToString & " : error by saving the database" & ex.Message.ToString)
+                    bool_saveFailed = True
+                    MsgBox("The data could not be saved : " & ex.Message & vbCrLf & "They are kept in " & gm_str_fileWorkingNameWithPath, MsgBoxStyle.Exclamation)
                 End Try
             End If
         End If
         ' Both deletes share one Try, so if the first throws, the working copy is not deleted.
         Try
             System.IO.File.Delete(gm_str_DummyNameWithPath)
-            System.IO.File.Delete(gm_str_fileWorkingNameWithPath)
+            If Not bool_saveFailed Then System.IO.File.Delete(gm_str_fileWorkingNameWithPath)
         Catch ex As Exception
             gm_logFile.WriteLine(System.DateTime.UtcNow.ToString & " : Error by deleting the template databases | message = " & ex.Message.ToString)
         End Try

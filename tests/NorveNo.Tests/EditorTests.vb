@@ -234,6 +234,18 @@ Public Class EditorTests
             Assert.Contains("Application closed at", File.ReadAllText(Path.Combine(desktop.Folder, "logFile_000.txt")))
             Assert.True(desktop.Start.IsDisposed)
         End Using
+
+        ' Where the chosen file can't be written, the work is kept and named to the user.
+        Using desktop As New Desktop
+            Dim editor As frmDruck = desktop.OpenEditor()
+            desktop.Pick(editor.ddlSp01, "Input module 8DI")
+            desktop.AnswerMessage("Yes")
+            desktop.AnswerFile("/proc/saved.mdb")
+            Dim messages As List(Of String) = desktop.AnswerMessage("OK")
+            editor.Close()
+            Assert.Contains("They are kept in " & Path.Combine(desktop.Folder, Work), Assert.Single(messages).Replace("\", "/"))
+            Assert.Equal(7L, desktop.Value(Work, "SELECT COUNT(*) FROM tblFeldinhalt"))
+        End Using
     End Sub
 
     <Fact>
