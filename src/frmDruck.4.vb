@@ -576,6 +576,8 @@ Partial Public Class frmDruck
             'schreibeponter auf true setzen -> das sagt uns, dass eine datei ausgewählt wurde
             writeSomething = True
         End If
+        ' Without a file there is nothing to export.
+        If Not writeSomething Then Exit Sub
 
         '#####################################################################################################################
         'START data procession from template file 
