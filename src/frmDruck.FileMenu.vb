@@ -829,7 +829,7 @@ Partial Public Class frmDruck
 
     ''' <summary>
     ''' Asks whether to save, then opens a template database by copying it over the working file.
-    ''' Yes (6) saves and goes on, and No (7) goes on without saving. Cancel leaves int_Erfolg True,
+    ''' Yes saves and goes on, and No goes on without saving. Cancel leaves int_Erfolg True,
     ''' and nothing is loaded.
     ''' </summary>
     Private Sub MenuItemOpenFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemOpenFile.Click
@@ -851,7 +851,7 @@ Partial Public Class frmDruck
         '===============================================================================================================
         'START Save the actual data
 
-        If int_messageboxResult = 6 Then
+        If int_messageboxResult = MsgBoxResult.Yes Then
             'yes entered
             'File was changed but no save was triggered, ask the user what to do with it.
             int_Erfolg = False
@@ -873,7 +873,7 @@ Partial Public Class frmDruck
             End Try
         End If
 
-        If int_messageboxResult = 7 Then
+        If int_messageboxResult = MsgBoxResult.No Then
             'no entered
             int_Erfolg = False
         End If
@@ -1054,7 +1054,7 @@ Partial Public Class frmDruck
             '===============================================================================================================
             'START Save the actual data
 
-            If int_messageboxResult = 6 Then
+            If int_messageboxResult = MsgBoxResult.Yes Then
                 'yes entered
                 'File was changed but no save was triggered, ask the user what to do with it.
                 blnAbort = False
@@ -1071,7 +1071,7 @@ Partial Public Class frmDruck
                 End Try
             End If
 
-            If int_messageboxResult = 7 Then
+            If int_messageboxResult = MsgBoxResult.No Then
                 'no entered
                 blnAbort = False
             End If

@@ -204,16 +204,15 @@ Partial Public Class frmDruck
 
     Private Sub frmDruck_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
         Dim SaveFileDialog As New System.Windows.Forms.SaveFileDialog
-        Dim int_test As Integer
+        Dim int_messageboxResult As Integer
         Dim bool_saveFailed As Boolean = False
         SaveFileDialog.Filter = "Microsoft Access Database (*.mdb)|*.mdb"
         SaveFileDialog.FilterIndex = 1
         SaveFileDialog.RestoreDirectory = True
 
         If (gm_bool_workHasChanged = True) Then
-            int_test = MsgBox("Save the actual data ?", MsgBoxStyle.YesNo)
-            ' 6 is the value MsgBox returns for Yes.
-            If (int_test = 6) Then
+            int_messageboxResult = MsgBox("Save the actual data ?", MsgBoxStyle.YesNo)
+            If (int_messageboxResult = MsgBoxResult.Yes) Then
                 Try
                     ' If the dialog is cancelled, nothing is saved and the working copy is still
                     ' deleted below. If the copy fails, the working copy is kept and named.
