@@ -15,10 +15,7 @@ Partial Public Class frmDruck
     'Add a control from the slot !
     Sub add_NewControlFromSCLslot(ByVal ddlAuswahl As System.Windows.Forms.ComboBox)
 
-        Dim blnSucceeded As Boolean = True
-
         Dim Position As Integer = 0
-        Dim longint_Position As Long = 0
         Dim str_Position As String = " "
         Dim str_Modultyp As String = " "
         Dim dblOffset As Double = 0
@@ -52,9 +49,6 @@ Partial Public Class frmDruck
         Dim byte_LinienFarbeB As Byte = 0
         Dim bnlMehrzeilig As Boolean = False
 
-
-        Dim i_int_Temp As Integer = 0
-
         Dim bool_firstLine As Boolean = True
 
 
@@ -82,10 +76,6 @@ Partial Public Class frmDruck
         Dim linksoben_LTOffset As Integer = ddlAuswahl.Left
 
         '##########################################
-
-        'for calculating the custom font size
-        Dim factor_CustomFontHeight As Double = 0
-        Dim counter As Integer = 0
 
         'Databasequery
         '#####################################################################################################################
@@ -503,7 +493,6 @@ Partial Public Class frmDruck
     Sub writeExcelFile()
         ' Exports the field texts of every slot to a CSV file. Rows are ordered by slot position,
         ' then by field order, one line per field row, separated by frmStart.g_str_Separator.
-        Dim blnSucceeded As Boolean = True
 
         'variables for writing to csv
         Dim dlgSave As SaveFileDialog
@@ -512,8 +501,6 @@ Partial Public Class frmDruck
         Dim objWriter As StreamWriter
         Dim writeSomething As Boolean = False
 
-        Dim Position As Integer = 0
-        Dim longint_Position As Long = 0
         Dim str_Position As String = " "
         Dim str_Modultyp As String = " "
         Dim dblOffset As Double = 0

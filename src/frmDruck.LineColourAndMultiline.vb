@@ -11,7 +11,6 @@ Partial Public Class frmDruck
         Dim str_zeilenpositionOben As String
         Dim str_zeilenpositionUnten As String
         Dim colorDlg As ColorDialog
-        Dim Alpha As Byte
         Dim Red As Byte
         Dim Green As Byte
         Dim Blue As Byte
@@ -32,7 +31,6 @@ Partial Public Class frmDruck
                 colorDlg.Color = Ctrl.BackColor
                 If colorDlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     Ctrl.BackColor = colorDlg.Color
-                    Alpha = colorDlg.Color.A
                     Red = colorDlg.Color.R
                     Green = colorDlg.Color.G
                     Blue = colorDlg.Color.B
@@ -66,7 +64,6 @@ Partial Public Class frmDruck
         Dim str_zeilenposition As Short
         Dim str_zeilenpositionUnten As String
         Dim colorDlg As ColorDialog
-        Dim Alpha As Byte
         Dim Red As Byte
         Dim Green As Byte
         Dim Blue As Byte
@@ -85,7 +82,6 @@ Partial Public Class frmDruck
                 colorDlg.Color = Ctrl.BackColor
                 If colorDlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     Ctrl.BackColor = colorDlg.Color
-                    Alpha = colorDlg.Color.A
                     Red = colorDlg.Color.R
                     Green = colorDlg.Color.G
                     Blue = colorDlg.Color.B
@@ -112,7 +108,6 @@ Partial Public Class frmDruck
 
     Private Sub ItemLinienfarbeSpalte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ItemLinienfarbeSpalte.Click
         Dim colorDlg As ColorDialog
-        Dim Alpha As Byte
         Dim Red As Byte
         Dim Green As Byte
         Dim Blue As Byte
@@ -127,7 +122,6 @@ Partial Public Class frmDruck
                     Ctrl.BackColor = colorDlg.Color
                 End If
             Next Ctrl
-            Alpha = colorDlg.Color.A
             Red = colorDlg.Color.R
             Green = colorDlg.Color.G
             Blue = colorDlg.Color.B
@@ -153,7 +147,6 @@ Partial Public Class frmDruck
     '-------------------------------------------------------------------
     Private Sub gm_ItemLinienfarbePage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles gm_ItemLinienfarbePage.Click
         Dim colorDlg As ColorDialog
-        Dim Alpha As Byte
         Dim Red As Byte
         Dim Green As Byte
         Dim Blue As Byte
@@ -169,7 +162,6 @@ Partial Public Class frmDruck
                     Ctrl.BackColor = colorDlg.Color
                 End If
             Next Ctrl
-            Alpha = colorDlg.Color.A
             Red = colorDlg.Color.R
             Green = colorDlg.Color.G
             Blue = colorDlg.Color.B
@@ -211,7 +203,6 @@ Partial Public Class frmDruck
 
     Private Sub ItemLinienfarbeFormular_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ItemLinienfarbeFormular.Click
         Dim colorDlg As ColorDialog
-        Dim Alpha As Byte
         Dim Red As Byte
         Dim Green As Byte
         Dim Blue As Byte
@@ -223,7 +214,6 @@ Partial Public Class frmDruck
                     Ctrl.BackColor = colorDlg.Color
                 End If
             Next Ctrl
-            Alpha = colorDlg.Color.A
             Red = colorDlg.Color.R
             Green = colorDlg.Color.G
             Blue = colorDlg.Color.B

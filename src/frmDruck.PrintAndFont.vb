@@ -385,7 +385,6 @@ Partial Public Class frmDruck
         'Variables
         Dim color_field As New ColorDialog
         Dim feldinhalt_row As String    'The Row in the tblFeldinhalt of SLC file; Needed for the WHERE case by the update
-        Dim byte_alpha As Byte  'alpha value for the color
         Dim byte_r As Byte  'red value for the color
         Dim byte_g As Byte  'green value for the color
         Dim byte_b As Byte  'blue value for the color
@@ -401,7 +400,6 @@ Partial Public Class frmDruck
             'the window on the screen will be changed
             Me.ActiveControl.ForeColor = color_field.Color
             'Variables for the update in the SLC
-            byte_alpha = color_field.Color.A
             byte_r = color_field.Color.R
             byte_g = color_field.Color.G
             byte_b = color_field.Color.B
@@ -443,7 +441,6 @@ Partial Public Class frmDruck
     Private Sub ItemSchriftfarbeSpalte_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ItemSchriftfarbeSpalte.Click
         'Variables
         Dim color_slot As New ColorDialog
-        Dim byte_alpha As Byte  'alpha value for the color
         Dim byte_r As Byte  'red value for the color
         Dim byte_g As Byte  'green value for the color
         Dim byte_b As Byte  'blue value for the color
@@ -465,7 +462,6 @@ Partial Public Class frmDruck
                 End If
             Next
             'Variables for the update in the SLC
-            byte_alpha = color_slot.Color.A
             byte_r = color_slot.Color.R
             byte_g = color_slot.Color.G
             byte_b = color_slot.Color.B
@@ -503,7 +499,6 @@ Partial Public Class frmDruck
         'Variables
         Dim arr_primaryKeys As New ArrayList   'array with the primary keys of the page
         Dim color_page As New ColorDialog
-        Dim byte_alpha As Byte  'alpha value for the color
         Dim byte_r As Byte  'red value for the color
         Dim byte_g As Byte  'green value for the color
         Dim byte_b As Byte  'blue value for the color
@@ -523,7 +518,6 @@ Partial Public Class frmDruck
                 End If
             Next
             'Variables for the update in the SLC
-            byte_alpha = color_page.Color.A
             byte_r = color_page.Color.R
             byte_g = color_page.Color.G
             byte_b = color_page.Color.B
@@ -587,7 +581,6 @@ Partial Public Class frmDruck
     Private Sub ItemSchriftfarbeFormular_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ItemSchriftfarbeFormular.Click
         'Variables
         Dim color_form As New ColorDialog
-        Dim byte_alpha As Byte  'alpha value for the color
         Dim byte_r As Byte  'red value for the color
         Dim byte_g As Byte  'green value for the color
         Dim byte_b As Byte  'blue value for the color
@@ -605,7 +598,6 @@ Partial Public Class frmDruck
                 End If
             Next
             'Variables for the update in the SLC
-            byte_alpha = color_form.Color.A
             byte_r = color_form.Color.R
             byte_g = color_form.Color.G
             byte_b = color_form.Color.B

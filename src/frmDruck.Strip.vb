@@ -136,33 +136,19 @@ Partial Public Class frmDruck
     ' Hier wird für jeden Slot mein Objekte hinzugefügt
     Sub add_NewControl(ByVal ddlAuswahl As ComboBox)
 
-        Dim isStartLabel As Boolean = True
-
         Dim int16_Modultyp As Int32
         Dim int16_TextPosition As Int32 = 2
         Dim int16_IOnummer As Int32
 
         Dim String_SQLTextfromDB As String
         Dim String_BindName As String
-        Dim string_Zeile As String = " "
         Dim String_SQLworkpiecenumber As String = " "
         Dim str_Group As String
 
-        Dim interger_IOnummer As Long = 0    ' Hier kommt zu der IOnummer aus der DB
-        Dim interger_IOnummer_intern As Long = 0    ' Hier kommt eine Integer-IOnummer. Diese wird dann in ZweiStellen konvertiert
-        Dim string_IOnummer As String = " "
-
         Dim double_Zeilenposition As Double = 0.0
-        Dim double_Reihenfolge As Double = 0.0
         Dim double_TextPosition As Double = 2
-        Dim bin_SlotNummer As String = " "
         Dim int32_Slot_Top As Double = ddlAuswahl.Top + 25
-        Dim int32_Slot_Left As Integer = 0
-        Dim double_SQLtextTop As Double = 0
-        Dim str_Slot As String = 0
 
-        Dim integer_zaehler As Integer = 0
-        Dim bin_Gesperrt As Boolean = False
         Dim int16_SlotIndex As Int32
         Dim int32_tempx As Int32
         Dim bin_MehrzeilerSlot As Boolean = False
