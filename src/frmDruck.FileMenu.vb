@@ -155,21 +155,21 @@ Partial Public Class frmDruck
                 End If
 
                 If Reader2.IsDBNull(8) Then
-                    byte_TopLinienFarbeR = CByte(0)
+                    byte_TopLinienFarbeR = 0
                 Else
-                    byte_TopLinienFarbeR = CByte(Reader2.GetByte(8))
+                    byte_TopLinienFarbeR = Reader2.GetByte(8)
                 End If
 
                 If Reader2.IsDBNull(9) Then
-                    byte_TopLinienFarbeG = CByte(0)
+                    byte_TopLinienFarbeG = 0
                 Else
-                    byte_TopLinienFarbeG = CByte(Reader2.GetByte(9))
+                    byte_TopLinienFarbeG = Reader2.GetByte(9)
                 End If
 
                 If Reader2.IsDBNull(10) Then
-                    byte_TopLinienFarbeB = CByte(0)
+                    byte_TopLinienFarbeB = 0
                 Else
-                    byte_TopLinienFarbeB = CByte(Reader2.GetByte(10))
+                    byte_TopLinienFarbeB = Reader2.GetByte(10)
                 End If
 
                 If Reader2.IsDBNull(11) Then
@@ -396,7 +396,7 @@ Partial Public Class frmDruck
                     .AutoSize = False
                     .TextAlign = System.Windows.Forms.HorizontalAlignment.Center
                     .BorderStyle = System.Windows.Forms.BorderStyle.None
-                    Dim fontstyle_font As FontStyle = New FontStyle
+                    Dim fontstyle_font As FontStyle
                     ' The stored byte is taken as FontStyle flags: 0 regular, 1 bold, 2 italic, 4
                     ' underline, 8 strikeout. For example, 3 gives bold italic.
                     fontstyle_font = byte_Schriftstyle
@@ -618,21 +618,21 @@ Partial Public Class frmDruck
                 End If
 
                 If Reader2.IsDBNull(8) Then
-                    byte_TopLinienFarbeR = CByte(0)
+                    byte_TopLinienFarbeR = 0
                 Else
-                    byte_TopLinienFarbeR = CByte(Reader2.GetByte(8))
+                    byte_TopLinienFarbeR = Reader2.GetByte(8)
                 End If
 
                 If Reader2.IsDBNull(9) Then
-                    byte_TopLinienFarbeG = CByte(0)
+                    byte_TopLinienFarbeG = 0
                 Else
-                    byte_TopLinienFarbeG = CByte(Reader2.GetByte(9))
+                    byte_TopLinienFarbeG = Reader2.GetByte(9)
                 End If
 
                 If Reader2.IsDBNull(10) Then
-                    byte_TopLinienFarbeB = CByte(0)
+                    byte_TopLinienFarbeB = 0
                 Else
-                    byte_TopLinienFarbeB = CByte(Reader2.GetByte(10))
+                    byte_TopLinienFarbeB = Reader2.GetByte(10)
                 End If
 
                 If Reader2.IsDBNull(11) Then

@@ -391,28 +391,27 @@ Partial Public Class frmDruck
             Try
                 ' int_Reihenfolge is read as Int16, so the template column must hold a 16-bit
                 ' value.
-                double_Zeilenposition = CInt(reader1.GetInt16(11))
-                Dim cmdTest As OleDb.OleDbCommand = DataCmd2
+                double_Zeilenposition = reader1.GetInt16(11)
                 ' OleDb binds parameters by position, not by name, so the AddWithValue calls below
                 ' must follow the order of the ? marks. binaer_Gesperrt is written as a literal 0
                 ' or 1 in the SQL text, so 12 columns take 11 parameters.
-                cmdTest.CommandText = ("INSERT INTO tblFeldinhalt (iidSlot, double_Reihenfolge, str_Feldinhalt, double_Feldhoehe, str_Schriftart, single_Schriftgrad, byte_Schriftstyle, byte_SchriftfarbeR, byte_SchriftfarbeG, byte_SchriftfarbeB, binaer_Gesperrt, double_Zeilenposition) VALUES (" _
+                DataCmd2.CommandText = ("INSERT INTO tblFeldinhalt (iidSlot, double_Reihenfolge, str_Feldinhalt, double_Feldhoehe, str_Schriftart, single_Schriftgrad, byte_Schriftstyle, byte_SchriftfarbeR, byte_SchriftfarbeG, byte_SchriftfarbeB, binaer_Gesperrt, double_Zeilenposition) VALUES (" _
                                        & "? , ? , ? , ? , ? , ? , ? , ? , ? , ? , " _
                                        & String_SQLworkpiecenumber & " , ?)")
-                cmdTest.Parameters.Clear()
-                cmdTest.Parameters.AddWithValue("@iidSlot", int32_SlotIDinDB)
-                cmdTest.Parameters.AddWithValue("@double_Reihenfolge", double_Zeilenposition)
-                cmdTest.Parameters.AddWithValue("@str_Feldinhalt", String_BindName)
-                cmdTest.Parameters.AddWithValue("@double_Feldhoehe", reader1.GetDouble(2))
-                cmdTest.Parameters.AddWithValue("@str_Schriftart", reader1.GetString(3))
-                cmdTest.Parameters.AddWithValue("@single_Schriftgrad", reader1.GetFloat(4))
-                cmdTest.Parameters.AddWithValue("@byte_Schriftstyle", reader1.GetByte(5))
-                cmdTest.Parameters.AddWithValue("@byte_SchriftfarbeR", reader1.GetByte(6))
-                cmdTest.Parameters.AddWithValue("@byte_SchriftfarbeG", reader1.GetByte(7))
-                cmdTest.Parameters.AddWithValue("@byte_SchriftfarbeB", reader1.GetByte(8))
+                DataCmd2.Parameters.Clear()
+                DataCmd2.Parameters.AddWithValue("@iidSlot", int32_SlotIDinDB)
+                DataCmd2.Parameters.AddWithValue("@double_Reihenfolge", double_Zeilenposition)
+                DataCmd2.Parameters.AddWithValue("@str_Feldinhalt", String_BindName)
+                DataCmd2.Parameters.AddWithValue("@double_Feldhoehe", reader1.GetDouble(2))
+                DataCmd2.Parameters.AddWithValue("@str_Schriftart", reader1.GetString(3))
+                DataCmd2.Parameters.AddWithValue("@single_Schriftgrad", reader1.GetFloat(4))
+                DataCmd2.Parameters.AddWithValue("@byte_Schriftstyle", reader1.GetByte(5))
+                DataCmd2.Parameters.AddWithValue("@byte_SchriftfarbeR", reader1.GetByte(6))
+                DataCmd2.Parameters.AddWithValue("@byte_SchriftfarbeG", reader1.GetByte(7))
+                DataCmd2.Parameters.AddWithValue("@byte_SchriftfarbeB", reader1.GetByte(8))
                 ' The row position starts at 2 and steps by 2 per field, in step with the text box
                 ' groups.
-                cmdTest.Parameters.AddWithValue("@double_Zeilenposition", double_TextPosition)
+                DataCmd2.Parameters.AddWithValue("@double_Zeilenposition", double_TextPosition)
 
                 DataCon2.Open()
                 DataCmd2.ExecuteNonQuery()

@@ -277,7 +277,7 @@ Partial Public Class frmDruck
                 End If
                 If DataDrSta.IsDBNull(2) = True Then
                 Else
-                    gm_str_author_DB = DataDrSta.GetString(2).ToString()
+                    gm_str_author_DB = DataDrSta.GetString(2)
                 End If
             End If
             DataDrSta.Close()
@@ -305,7 +305,7 @@ Partial Public Class frmDruck
                 End If
                 If DataDrSta.IsDBNull(2) = True Then
                 Else
-                    gm_str_author_slot = DataDrSta.GetString(2).ToString()
+                    gm_str_author_slot = DataDrSta.GetString(2)
                 End If
             End If
             DataDrSta.Close()

@@ -1,12 +1,12 @@
 Partial Public Class frmInfo
     Inherits System.Windows.Forms.Form
     ' 'variables that stores the messages from frmStart
-    Dim str_mylblInfo_Version_SLCDB_Text As String = New [String]({" "c})
-    Dim str_mylblInfo_Version_SLCSlot_Text As String = New [String]({" "c})
-    Dim str_mylblInfo3_Text As String = New [String]({" "c})
-    Dim str_mylblInfo4_Text As String = New [String]({" "c})
-    Dim str_mylblInfo5_Text As String = New [String]({" "c})
-    Dim str_mycmdSchliessen_Text As String = New [String]({" "c})
+    Dim str_mylblInfo_Version_SLCDB_Text As String = " "
+    Dim str_mylblInfo_Version_SLCSlot_Text As String = " "
+    Dim str_mylblInfo3_Text As String = " "
+    Dim str_mylblInfo4_Text As String = " "
+    Dim str_mylblInfo5_Text As String = " "
+    Dim str_mycmdSchliessen_Text As String = " "
 
     Dim int16_offset_left As Short = 0
     Dim int16_offset_top As Short = 0
