@@ -19,7 +19,7 @@ Partial Public Class frmDruck
         Dim str_Position As String = " "
         Dim str_Modultyp As String = " "
         Dim dblOffset As Double = 0
-        Dim bnlFeedNoConnection As Boolean = False
+        Dim bnlRand As Boolean = False
         Dim TopOffset As Double = 0
         Dim Left_offset As Double = 0
 
@@ -61,15 +61,15 @@ Partial Public Class frmDruck
         Dim int_GlobalPosition As Integer = 28 * (gm_int_page - 1) + Position
 
         '###################################
-        'Label top and left in millimeters
+        'Label top and left in pixels
         TopOffset = getTopValue(Position)
         Left_offset = getLeftValue(Position)
 
-        'height of a inch in twips
-        Dim inchy As Double = TopOffset
+        'top of the next control, in pixels
+        Dim double_Top As Double = TopOffset
 
-        'setting the factor for the label creation
-        Dim TOwnedLabel As Double
+        'setting the factor from millimetres to pixels for the label creation
+        Dim factor_mmToPixel As Double
 
         ' The combo box's left edge, where the form has it now (scrolled or scaled), is used for
         ' every field of the slot, as in add_NewControl.
@@ -131,9 +131,9 @@ Partial Public Class frmDruck
                 End If
 
                 If Reader2.IsDBNull(4) Then
-                    bnlFeedNoConnection = False
+                    bnlRand = False
                 Else
-                    bnlFeedNoConnection = Reader2.GetBoolean(4)
+                    bnlRand = Reader2.GetBoolean(4)
                 End If
 
                 If Reader2.IsDBNull(5) Then
@@ -263,9 +263,9 @@ Partial Public Class frmDruck
                 End If
 
                 ' Only the first row of a slot builds the two border labels and the top line. It
-                ' also resets inchy to 25 pixels below the combo box, so TopOffset does not decide
-                ' the placement. TOwnedLabel is set only here, and the first row always passes
-                ' here before the value is used below.
+                ' also resets double_Top to 25 pixels below the combo box, so TopOffset does not
+                ' decide the placement. factor_mmToPixel is set only here, and the first row always
+                ' passes here before the value is used below.
                 If bool_firstLine Then
                     'Label for printing "module description" for the designer
                     bool_firstLine = False
@@ -273,10 +273,10 @@ Partial Public Class frmDruck
                     'Create the border
                     '#################################################################################
 
-                    inchy = TopOffset
+                    double_Top = TopOffset
                     'das top zu ermitteln um die genze anpassung durchführen zu können
-                    inchy = ddlAuswahl.Top + 25
-                    TOwnedLabel = 3.932
+                    double_Top = ddlAuswahl.Top + 25
+                    factor_mmToPixel = 3.932
                     'Set the position line counter -> to 2 because of the LblPrint_LT
                     Position = 2
 
@@ -286,7 +286,7 @@ Partial Public Class frmDruck
                         ' The two white border labels sit side by side, each 40 pixels wide,
                         ' starting one pixel left of the combo box. Their border is drawn only
                         ' while ItemRand is checked.
-                        .Top = CInt(inchy)
+                        .Top = CInt(double_Top)
                         .Left = ddlAuswahl.Left - 1
                         .Width = 40
                         .Height = 211
@@ -312,7 +312,7 @@ Partial Public Class frmDruck
 
                     'Set the properties for the BorderRT
                     With reBorderRT
-                        .Top = CInt(inchy)
+                        .Top = CInt(double_Top)
                         .Left = ddlAuswahl.Left - 1 + 40
                         .Width = 40
                         .Height = 211
@@ -339,7 +339,7 @@ Partial Public Class frmDruck
                     ' This is a one-pixel line in the line colour of the first row, placed above
                     ' the first field. BringToFront keeps it over the text box.
                     With reLabel
-                        .Top = inchy
+                        .Top = double_Top
                         .Left = linksoben_LTOffset
                         .Width = 38
                         .Height = 1
@@ -366,12 +366,12 @@ Partial Public Class frmDruck
 
                 'Set the properties for the TextBox
                 With reTextBox
-                    .Top = inchy
+                    .Top = double_Top
                     .Left = linksoben_LTOffset
                     .Width = 38
-                    ' Field height is scaled by TOwnedLabel. A double_Feldhoehe of 5 gives 19.66,
-                    ' which the Integer Height rounds to 20; a null height gives 0.
-                    .Height = double_Feldhoehe * TOwnedLabel
+                    ' Field height is scaled by factor_mmToPixel. A double_Feldhoehe of 5 gives
+                    ' 19.66, which the Integer Height rounds to 20; a null height gives 0.
+                    .Height = double_Feldhoehe * factor_mmToPixel
                     ' Text is assigned before the TextChanged handler is attached below, so
                     ' filling the field while loading does not write back to the database.
                     .Text = str_Feldinhalt2
@@ -426,9 +426,9 @@ Partial Public Class frmDruck
                 Dim reLabel2 As New System.Windows.Forms.Label()
                 'Set the properties for the label
                 With reLabel2
-                    ' The line sits at the bottom edge of the text box. Example: inchy 125 and
+                    ' The line sits at the bottom edge of the text box. Example: double_Top 125 and
                     ' height 19.66 give CInt(144.66) = 145.
-                    .Top = CInt((inchy + (double_Feldhoehe * TOwnedLabel)))
+                    .Top = CInt((double_Top + (double_Feldhoehe * factor_mmToPixel)))
                     .Left = linksoben_LTOffset
                     .Width = 38
                     .Height = 1
@@ -453,13 +453,13 @@ Partial Public Class frmDruck
 
                 'increment the position loop
                 '########################################################################################
-                inchy = inchy + (double_Feldhoehe * TOwnedLabel)
+                double_Top = double_Top + (double_Feldhoehe * factor_mmToPixel)
                 ' Positions step by two, so text boxes get the even numbers 02, 04, 06 and the
                 ' lines below them the odd numbers 03, 05, 07. The UPDATE in txt_TextChanged
                 ' matches this number against double_Zeilenposition. The rows of a slot must
                 ' therefore carry 2, 4, 6 in the order of double_Reihenfolge for edits to reach
-                ' the right row. inchy keeps the unrounded sum, so the rounding of each control's
-                ' Top does not add up down the slot.
+                ' the right row. double_Top keeps the unrounded sum, so the rounding of each
+                ' control's Top does not add up down the slot.
                 Position = Position + 2
                 '########################################################################################
 
@@ -488,23 +488,23 @@ Partial Public Class frmDruck
 
     End Sub
 
-    'export as exel
+    'export as CSV
     '##################################################################################################
-    Sub writeExcelFile()
+    Sub writeCsvFile()
         ' Exports the field texts of every slot to a CSV file. Rows are ordered by slot position,
         ' then by field order, one line per field row, separated by frmStart.g_str_Separator.
 
         'variables for writing to csv
         Dim dlgSave As SaveFileDialog
-        Dim strSourceFile As String
-        Dim f5 As FileInfo
+        Dim strTargetFile As String
+        Dim exportFile As FileInfo
         Dim objWriter As StreamWriter
         Dim writeSomething As Boolean = False
 
         Dim str_Position As String = " "
         Dim str_Modultyp As String = " "
         Dim dblOffset As Double = 0
-        Dim bnlFeedNoConnection As Boolean = False
+        Dim bnlRand As Boolean = False
 
         'temporary variables for grapping them out of the datatable
         Dim str_AuswahlName As String = " "
@@ -542,12 +542,12 @@ Partial Public Class frmDruck
         dlgSave.RestoreDirectory = True
 
         If dlgSave.ShowDialog() = DialogResult.OK Then
-            strSourceFile = dlgSave.FileName
-            f5 = New FileInfo(strSourceFile) 'create a file object
+            strTargetFile = dlgSave.FileName
+            exportFile = New FileInfo(strTargetFile) 'create a file object
             ' The file is deleted first because the writer below opens in append mode. Without
             ' this, a new export would be added after the old content.
-            If f5.Exists Then 'only if it exists
-                f5.Delete() 'now delete it
+            If exportFile.Exists Then 'only if it exists
+                exportFile.Delete() 'now delete it
             End If
             'creating a new file
             objWriter = My.Computer.FileSystem.OpenTextFileWriter(dlgSave.FileName, True)
@@ -605,9 +605,9 @@ Partial Public Class frmDruck
                 End If
 
                 If Reader2.IsDBNull(4) Then
-                    bnlFeedNoConnection = False
+                    bnlRand = False
                 Else
-                    bnlFeedNoConnection = Reader2.GetBoolean(4)
+                    bnlRand = Reader2.GetBoolean(4)
                 End If
 
 
@@ -816,7 +816,7 @@ Partial Public Class frmDruck
 
     ''' <summary>
     ''' Asks whether to save, then opens a template database by copying it over the working file.
-    ''' Yes saves and goes on, and No goes on without saving. Cancel leaves int_Erfolg True,
+    ''' Yes saves and goes on, and No goes on without saving. Cancel leaves bool_cancelled True,
     ''' and nothing is loaded.
     ''' </summary>
     Private Sub MenuItemOpenFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemOpenFile.Click
@@ -829,8 +829,8 @@ Partial Public Class frmDruck
         dlgOpen.Filter = "Microsoft Access Database (*.mdb)|*.mdb"
         dlgOpen.FilterIndex = 1
 
-        Dim int_Erfolg As Boolean = True
-        Dim int_Erfolg2 As Boolean = True
+        Dim bool_cancelled As Boolean = True
+        Dim bool_isTemplate As Boolean = True
         Dim int_messageboxResult As Integer = 0
 
         int_messageboxResult = MsgBox("Save the actual data before loading new data ?", MsgBoxStyle.YesNoCancel)
@@ -841,11 +841,11 @@ Partial Public Class frmDruck
         If int_messageboxResult = MsgBoxResult.Yes Then
             'yes entered
             'File was changed but no save was triggered, ask the user what to do with it.
-            int_Erfolg = False
+            bool_cancelled = False
 
             Try
                 ' A cancelled save dialog or a failed copy still goes on to the open dialog, since
-                ' int_Erfolg is already False.
+                ' bool_cancelled is already False.
                 If dlgSave.ShowDialog() = DialogResult.OK Then
                     gm_str_fileTargetName = dlgSave.FileName
                     'Copy the the database to the file name
@@ -862,14 +862,14 @@ Partial Public Class frmDruck
 
         If int_messageboxResult = MsgBoxResult.No Then
             'no entered
-            int_Erfolg = False
+            bool_cancelled = False
         End If
 
         'END Save the actual data
 
         '===============================================================================================================
 
-        If int_Erfolg Then
+        If bool_cancelled Then
             'nothing at the moment -> cancel requested
         Else
             'check to define the right file
@@ -920,10 +920,10 @@ Partial Public Class frmDruck
                         ' The field attribute database is refused with its own message.
                         If strDBtype = "DB-Source" Then
                             MessageBox.Show("This file is the DB with the fieldattributes !")
-                            int_Erfolg2 = False
+                            bool_isTemplate = False
                         Else
                             MessageBox.Show("Wrong DB-Type !")
-                            int_Erfolg2 = False
+                            bool_isTemplate = False
                         End If
                     End If
 
@@ -934,7 +934,7 @@ Partial Public Class frmDruck
                     DataCon2.Close()
 
                 Catch ex As System.Exception
-                    int_Erfolg2 = False
+                    bool_isTemplate = False
 
                     'close the db connection
                     DataCon2.Close()
@@ -945,7 +945,7 @@ Partial Public Class frmDruck
                 ' Only an accepted template resets to page 1 and redraws. The change flag is
                 ' cleared after the redraw, so anything set while drawing does not count as an
                 ' edit.
-                If int_Erfolg2 Then
+                If bool_isTemplate Then
                     Me.Text = "S-LabelCreator (DB - " + gm_str_fileTargetName + ")"
 
                     'load the database page 1
@@ -1119,7 +1119,7 @@ Partial Public Class frmDruck
         UpdateSeparator(frmStart.g_str_Separator)
 
         'Now do our processing with the separator..
-        writeExcelFile()
+        writeCsvFile()
 
     End Sub
 

@@ -7,7 +7,7 @@ Partial Public Class frmDruck
     ' Methode um alle Objekte des Typen label in einer comboBox zu löschen
     Sub remove_Control(ByVal ddlAuswahl As ComboBox)
 
-        Dim vommControl As Object
+        Dim objControl As Object
 
         ' Alle Dropdowns löschen
         Dim bool_deleted As Boolean = False
@@ -17,13 +17,13 @@ Partial Public Class frmDruck
                 ' Removing from Controls inside For Each breaks the enumeration, so each removal
                 ' leaves the loop and the scan restarts. The While ends only after a full pass
                 ' removes nothing.
-                For Each vommControl In Me.Controls
+                For Each objControl In Me.Controls
                     ' Characters 4 to 8 of every name built in add_NewControl hold the picker's
                     ' four characters plus "_". The match uses ActiveControl, not ddlAuswahl, so
                     ' the picker must have focus when this runs.
-                    If Mid(vommControl.Name, 4, 5) = Mid(ActiveControl.Name, 4, 4) & "_" Then
-                        Me.Controls.Remove(vommControl)
-                        If CompilationConfiguration = "debug" Then gm_logFile.WriteLine(" Removed from the ActiveForm&database: " & vommControl.Name.ToString)
+                    If Mid(objControl.Name, 4, 5) = Mid(ActiveControl.Name, 4, 4) & "_" Then
+                        Me.Controls.Remove(objControl)
+                        If CompilationConfiguration = "debug" Then gm_logFile.WriteLine(" Removed from the ActiveForm&database: " & objControl.Name.ToString)
                         bool_deleted = False
                         Exit For
                     End If
@@ -56,7 +56,7 @@ Partial Public Class frmDruck
     ' Methode um alle Objekte des FRM>DB zu loeschen 
     Sub remove_allControls()
 
-        Dim vommControl As Object
+        Dim objControl As Object
 
 
         Dim bool_deleted As Boolean = False
@@ -64,10 +64,10 @@ Partial Public Class frmDruck
             bool_deleted = True
             ' Same restart-after-removal scan as in remove_Control, so the enumeration never sees
             ' a changed collection. Nothing is deleted from the database here.
-            For Each vommControl In Me.Controls
-                If Mid(vommControl.Name, 4, 5) = Mid(ActiveControl.Name, 4, 4) & "_" Then
-                    Me.Controls.Remove(vommControl)
-                    gm_logFile.WriteLine(" Removed from the ActiveForm : " & vommControl.Name.ToString)
+            For Each objControl In Me.Controls
+                If Mid(objControl.Name, 4, 5) = Mid(ActiveControl.Name, 4, 4) & "_" Then
+                    Me.Controls.Remove(objControl)
+                    gm_logFile.WriteLine(" Removed from the ActiveForm : " & objControl.Name.ToString)
                     bool_deleted = False
                     Exit For
                 End If
@@ -136,31 +136,31 @@ Partial Public Class frmDruck
     ' Hier wird für jeden Slot mein Objekte hinzugefügt
     Sub add_NewControl(ByVal ddlAuswahl As ComboBox)
 
-        Dim int16_Modultyp As Int32
-        Dim int16_TextPosition As Int32 = 2
-        Dim int16_IOnummer As Int32
+        Dim int32_iidLanguage As Int32
+        Dim int32_TextPosition As Int32 = 2
+        Dim int32_IOnummer As Int32
 
         Dim String_SQLTextfromDB As String
         Dim String_BindName As String
-        Dim String_SQLworkpiecenumber As String = " "
+        Dim String_SQLgesperrt As String = " "
         Dim str_Group As String
 
-        Dim double_Zeilenposition As Double = 0.0
+        Dim double_Reihenfolge As Double = 0.0
         Dim double_TextPosition As Double = 2
-        Dim int32_Slot_Top As Double = ddlAuswahl.Top + 25
+        Dim double_Slot_Top As Double = ddlAuswahl.Top + 25
 
-        Dim int16_SlotIndex As Int32
-        Dim int32_tempx As Int32
+        Dim int32_SlotIndex As Int32
+        Dim int32_IOoffset As Int32
         Dim bin_MehrzeilerSlot As Boolean = False
 
-        Dim int32_currendSlotNumber As Int32
+        Dim int32_currentSlotNumber As Int32
         Dim int32_SlotIDinDB As Integer
 
         ' first create in the lt. border and the right border
         Dim lbl_border_lt As Label = New Label
         ' The two 40 px border labels sit side by side and span the 80 px slot, 211 px high.
         With lbl_border_lt
-            .Top = int32_Slot_Top
+            .Top = double_Slot_Top
             .Left = ddlAuswahl.Left - 1
             .Width = 40
             .Height = 211
@@ -179,7 +179,7 @@ Partial Public Class frmDruck
 
         Dim lbl_border_rt As Label = New Label
         With lbl_border_rt
-            .Top = int32_Slot_Top
+            .Top = double_Slot_Top
             .Left = ddlAuswahl.Left - 1 + 40
             .Width = 40
             .Height = 211
@@ -214,10 +214,10 @@ Partial Public Class frmDruck
                 ' The database heights and offsets are multiplied by 3.932 to give pixels, e.g.
                 ' offset 10 moves 39.32 px down. The running top is a Double and is rounded only
                 ' when assigned to .Top.
-                int32_Slot_Top += reader.GetDouble(0) * 3.932
+                double_Slot_Top += reader.GetDouble(0) * 3.932
                 Dim lbl_line As Label = New Label
                 With lbl_line
-                    .Top = int32_Slot_Top
+                    .Top = double_Slot_Top
                     .Left = ddlAuswahl.Left
                     .Width = 38
                     .Height = 1
@@ -232,7 +232,7 @@ Partial Public Class frmDruck
 
                 ' This holds tblModultyp.iidLanguage and is joined into the next query's text. If
                 ' no row matched, it stays 0 and the next query uses iidLanguage = 0.
-                int16_Modultyp = reader.GetInt32(1)
+                int32_iidLanguage = reader.GetInt32(1)
                 If CompilationConfiguration = "debug" Then gm_logFile.WriteLine("label     : " & lbl_line.Name)
             End If
             reader.Close()
@@ -246,24 +246,24 @@ Partial Public Class frmDruck
         frmStart.DataCmd.CommandText = ("SELECT str_Modultyp, str_Feldinhalt, double_Feldhoehe, str_Schriftart, single_Schriftgrad, byte_Schriftstyle, byte_SchriftfarbeR, byte_SchriftfarbeG, byte_SchriftfarbeB, binaer_Gesperrt, double_Offset, int_Reihenfolge, int_IOnummer, binaer_SlotNummer, binaer_Mehrzeilig" &
                                    " FROM tblModultyp" &
                                    " INNER JOIN tblFeldinhalt ON tblFeldinhalt.iidModultyp = tblModultyp.iidModultyp" &
-                                   " WHERE tblModultyp.iidLanguage = " & int16_Modultyp & " AND str_Modultyp = ?" &
+                                   " WHERE tblModultyp.iidLanguage = " & int32_iidLanguage & " AND str_Modultyp = ?" &
                                    " ORDER BY int_Reihenfolge")
         frmStart.DataCmd.Parameters.Clear()
         frmStart.DataCmd.Parameters.AddWithValue("@str_Modultyp", ddlAuswahl.Text)
         String_SQLTextfromDB = ""
         ' Everything after the fifth character of the picker name must parse as an integer, or
         ' this throws outside any Try. Subtracting 1 makes the index 0-based.
-        int16_SlotIndex = Integer.Parse(ddlAuswahl.Name.Substring(5)) - 1   ' Damit die Slotnummer ordentlich von 0 anfängt.
+        int32_SlotIndex = Integer.Parse(ddlAuswahl.Name.Substring(5)) - 1   ' Damit die Slotnummer ordentlich von 0 anfängt.
         ' IO numbers are spaced 16 per slot, e.g. slot position 3 gives index 2, offset 32, so IO
         ' number 5 becomes 37.
-        int32_tempx = 16 * int16_SlotIndex
+        int32_IOoffset = 16 * int32_SlotIndex
 
-        int16_IOnummer = 0
+        int32_IOnummer = 0
         bin_MehrzeilerSlot = False
 
         ' 28 slots per page, e.g. page 2, slot position 3 gives 28 + 3 - 1 = 30. getPrimaryKey
         ' below gets the 1-based value 31.
-        int32_currendSlotNumber = 28 * (gm_int_page - 1) + Integer.Parse(ddlAuswahl.Name.Substring(5)) - 1
+        int32_currentSlotNumber = 28 * (gm_int_page - 1) + Integer.Parse(ddlAuswahl.Name.Substring(5)) - 1
         frmStart.DataCon.Open()
 
         ' Mit dem SQL werden alle Objekte mit der richtigen Verteilung angelegt
@@ -273,9 +273,9 @@ Partial Public Class frmDruck
             str_Group = ""
 
             If reader1.IsDBNull(12) Then
-                int16_IOnummer = 0
+                int32_IOnummer = 0
             Else
-                int16_IOnummer = reader1.GetInt32(12)
+                int32_IOnummer = reader1.GetInt32(12)
             End If
 
             If reader1.IsDBNull(13) Then
@@ -291,11 +291,11 @@ Partial Public Class frmDruck
                 String_BindName = String_SQLTextfromDB
 
             ElseIf reader1.IsDBNull(12) = False Then
-                int16_IOnummer = int32_tempx + int16_IOnummer
-                String_BindName = String_SQLTextfromDB & int16_IOnummer.ToString
+                int32_IOnummer = int32_IOoffset + int32_IOnummer
+                String_BindName = String_SQLTextfromDB & int32_IOnummer.ToString
 
             ElseIf bin_MehrzeilerSlot = True Then
-                String_BindName = String_SQLTextfromDB & int32_currendSlotNumber.ToString
+                String_BindName = String_SQLTextfromDB & int32_currentSlotNumber.ToString
             End If
 
             Dim text_Feldinhalt As TextBox = New TextBox
@@ -303,14 +303,14 @@ Partial Public Class frmDruck
                 ' Hier werden die Attribute pro Feldinhalt zugeordnet
 
                 ' Definition von Hoehe, Breite und Position pro Objekt
-                .Top = int32_Slot_Top
+                .Top = double_Slot_Top
                 .Left = ddlAuswahl.Left
                 .Width = 38
                 .Height = reader1.GetDouble(2) * 3.932
                 .Text = String_BindName
 
                 ' Den Namen des Objektes provisorisch für die Laufzeit aufbauen
-                str_Group = int16_TextPosition.ToString
+                str_Group = int32_TextPosition.ToString
                 ' Text boxes take even two-digit groups 02, 04, 06 and so on. Their lines take the
                 ' odd group after them, and the offset line is 00.
                 str_Group = str_Group.PadLeft(2, "0")
@@ -353,13 +353,13 @@ Partial Public Class frmDruck
             ' Das zweite Objekt im FRM: Ein Line
             Dim lbl_line As Label = New Label
             With lbl_line
-                .Top = int32_Slot_Top + reader1.GetDouble(2) * 3.932
+                .Top = double_Slot_Top + reader1.GetDouble(2) * 3.932
                 .Left = ddlAuswahl.Left
                 .Width = 38
                 .Height = 1
 
                 'Setzen, des Strukturnamens 'SystemString_eLabel?? + TextObjektNamenAnzahl
-                str_Group = (int16_TextPosition + 1).ToString
+                str_Group = (int32_TextPosition + 1).ToString
                 str_Group = str_Group.PadLeft(2, "0")
 
                 ' Den Namen des Objektes definitiv für die Laufzeit aufbauen
@@ -377,30 +377,30 @@ Partial Public Class frmDruck
 
             If CompilationConfiguration = "debug" Then gm_logFile.WriteLine("line      : " & lbl_line.Name)
 
-            int32_Slot_Top += reader1.GetDouble(2) * 3.932
-            int16_TextPosition += 2
-            String_SQLworkpiecenumber = "0"
+            double_Slot_Top += reader1.GetDouble(2) * 3.932
+            int32_TextPosition += 2
+            String_SQLgesperrt = "0"
 
             'Checei ob das Feld gesperrt ist
             If reader1.GetBoolean(9) = True Then
-                String_SQLworkpiecenumber = "1"
+                String_SQLgesperrt = "1"
             End If
 
-            int32_SlotIDinDB = getPrimaryKey(int32_currendSlotNumber + 1)
+            int32_SlotIDinDB = getPrimaryKey(int32_currentSlotNumber + 1)
 
             Try
                 ' int_Reihenfolge is read as Int16, so the template column must hold a 16-bit
                 ' value.
-                double_Zeilenposition = reader1.GetInt16(11)
+                double_Reihenfolge = reader1.GetInt16(11)
                 ' OleDb binds parameters by position, not by name, so the AddWithValue calls below
                 ' must follow the order of the ? marks. binaer_Gesperrt is written as a literal 0
                 ' or 1 in the SQL text, so 12 columns take 11 parameters.
                 DataCmd2.CommandText = ("INSERT INTO tblFeldinhalt (iidSlot, double_Reihenfolge, str_Feldinhalt, double_Feldhoehe, str_Schriftart, single_Schriftgrad, byte_Schriftstyle, byte_SchriftfarbeR, byte_SchriftfarbeG, byte_SchriftfarbeB, binaer_Gesperrt, double_Zeilenposition) VALUES (" _
                                        & "? , ? , ? , ? , ? , ? , ? , ? , ? , ? , " _
-                                       & String_SQLworkpiecenumber & " , ?)")
+                                       & String_SQLgesperrt & " , ?)")
                 DataCmd2.Parameters.Clear()
                 DataCmd2.Parameters.AddWithValue("@iidSlot", int32_SlotIDinDB)
-                DataCmd2.Parameters.AddWithValue("@double_Reihenfolge", double_Zeilenposition)
+                DataCmd2.Parameters.AddWithValue("@double_Reihenfolge", double_Reihenfolge)
                 DataCmd2.Parameters.AddWithValue("@str_Feldinhalt", String_BindName)
                 DataCmd2.Parameters.AddWithValue("@double_Feldhoehe", reader1.GetDouble(2))
                 DataCmd2.Parameters.AddWithValue("@str_Schriftart", reader1.GetString(3))
