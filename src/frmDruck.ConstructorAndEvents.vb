@@ -206,7 +206,7 @@ Partial Public Class frmDruck
         ' all four steps receive the same key.
         remove_MenueItems()
         read_ModulTypeMenueItems(gm_str_Language)
-        write_ModulTypeItemsToTheObjects(gm_str_Language)
+        write_MenueItemsToTheObjects(gm_str_Language)
         UpdateLanguage(gm_str_Language)
     End Sub
 
@@ -214,7 +214,7 @@ Partial Public Class frmDruck
         gm_str_Language = MenuItemLanguage2.Text
         remove_MenueItems()
         read_ModulTypeMenueItems(gm_str_Language)
-        write_ModulTypeItemsToTheObjects(gm_str_Language)
+        write_MenueItemsToTheObjects(gm_str_Language)
         UpdateLanguage(gm_str_Language)
     End Sub
 
@@ -222,7 +222,7 @@ Partial Public Class frmDruck
         gm_str_Language = MenuItemLanguage3.Text
         remove_MenueItems()
         read_ModulTypeMenueItems(gm_str_Language)
-        write_ModulTypeItemsToTheObjects(gm_str_Language)
+        write_MenueItemsToTheObjects(gm_str_Language)
         UpdateLanguage(gm_str_Language)
     End Sub
 
@@ -230,7 +230,7 @@ Partial Public Class frmDruck
         gm_str_Language = MenuItemLanguage4.Text
         remove_MenueItems()
         read_ModulTypeMenueItems(gm_str_Language)
-        write_ModulTypeItemsToTheObjects(gm_str_Language)
+        write_MenueItemsToTheObjects(gm_str_Language)
         UpdateLanguage(gm_str_Language)
     End Sub
 
@@ -238,7 +238,7 @@ Partial Public Class frmDruck
         gm_str_Language = MenuItemLanguage5.Text
         remove_MenueItems()
         read_ModulTypeMenueItems(gm_str_Language)
-        write_ModulTypeItemsToTheObjects(gm_str_Language)
+        write_MenueItemsToTheObjects(gm_str_Language)
         UpdateLanguage(gm_str_Language)
     End Sub
 
@@ -246,7 +246,7 @@ Partial Public Class frmDruck
         gm_str_Language = MenuItemLanguage6.Text
         remove_MenueItems()
         read_ModulTypeMenueItems(gm_str_Language)
-        write_ModulTypeItemsToTheObjects(gm_str_Language)
+        write_MenueItemsToTheObjects(gm_str_Language)
         UpdateLanguage(gm_str_Language)
     End Sub
 
@@ -254,7 +254,7 @@ Partial Public Class frmDruck
         gm_str_Language = MenuItemLanguage7.Text
         remove_MenueItems()
         read_ModulTypeMenueItems(gm_str_Language)
-        write_ModulTypeItemsToTheObjects(gm_str_Language)
+        write_MenueItemsToTheObjects(gm_str_Language)
         UpdateLanguage(gm_str_Language)
     End Sub
 
@@ -262,7 +262,7 @@ Partial Public Class frmDruck
         gm_str_Language = MenuItemLanguage8.Text
         remove_MenueItems()
         read_ModulTypeMenueItems(gm_str_Language)
-        write_ModulTypeItemsToTheObjects(gm_str_Language)
+        write_MenueItemsToTheObjects(gm_str_Language)
         UpdateLanguage(gm_str_Language)
     End Sub
 

@@ -951,7 +951,7 @@ Partial Public Class frmDruck
                     'load the database page 1
                     gm_int_page = 1
                     gm_bool_newDB = True
-                    frm_printAnotherPage(gm_int_page)
+                    frm_showAnotherPage(gm_int_page)
                     gm_bool_workHasChanged = False
                 Else
                     'Copy the dummy to the working file - if the db which should be opend was not the right one

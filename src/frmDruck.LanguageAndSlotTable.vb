@@ -110,7 +110,7 @@ Partial Public Class frmDruck
     ''' <summary>
     ''' Sets the menu captions and the language-dependent global strings from tblLanguage.
     ''' </summary>
-    Sub write_ModulTypeItemsToTheObjects(ByVal str_language As String)
+    Sub write_MenueItemsToTheObjects(ByVal str_language As String)
 
         Try
 
@@ -487,7 +487,7 @@ Partial Public Class frmDruck
     ''' Replaces the displayed page by clearing all 28 slots and then loading each one from tblSlot
     ''' for the given page number.
     ''' </summary>
-    Private Sub frm_printAnotherPage(ByVal int16_pageNumber As Int16)
+    Private Sub frm_showAnotherPage(ByVal int16_pageNumber As Int16)
 
         remove_TheLabels()
 

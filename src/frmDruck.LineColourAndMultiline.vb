@@ -9,7 +9,7 @@ Partial Public Class frmDruck
     '------------------------------------------------------------------
     Private Sub ItemLinienfarbeoberhalb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ItemLinienfarbeoberhalb.Click
         Dim str_zeilenpositionOben As String
-        Dim str_zeilenpositionUnten As String
+        Dim str_labelName As String
         Dim colorDlg As ColorDialog
         Dim Red As Byte
         Dim Green As Byte
@@ -20,11 +20,11 @@ Partial Public Class frmDruck
         int_primaryKey = getPrimaryKey(Mid(Me.ActiveControl.Name, 6, 2))
 
         For Each Ctrl In Me.Controls
-            str_zeilenpositionUnten = Mid(Ctrl.Name, 1, 10)
+            str_labelName = Mid(Ctrl.Name, 1, 10)
             ' Lines are drawn as labels, and a label's BackColor is its line colour. Chars 4-8 of
             ' the active field's name plus a two-digit row give the 10-char label name for the row
             ' above. For example, row "05" matches the label ending "04".
-            If str_zeilenpositionUnten = "lbl" & Mid(Me.ActiveControl.Name, 4, 5) & CInt(str_zeilenpositionOben - 1).ToString.PadLeft(2, "0"c) Then
+            If str_labelName = "lbl" & Mid(Me.ActiveControl.Name, 4, 5) & CInt(str_zeilenpositionOben - 1).ToString.PadLeft(2, "0"c) Then
                 ' A dialog opens for every label that matches. If none matches, nothing is shown
                 ' or saved.
                 colorDlg = New ColorDialog()
@@ -61,7 +61,7 @@ Partial Public Class frmDruck
     End Sub
 
     Private Sub ItemLinienfarbeunterhalb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ItemLinienfarbeunterhalb.Click
-        Dim str_zeilenposition As Short
+        Dim short_zeilenposition As Short
         Dim str_zeilenpositionUnten As String
         Dim colorDlg As ColorDialog
         Dim Red As Byte
@@ -69,15 +69,15 @@ Partial Public Class frmDruck
         Dim Blue As Byte
         Dim Ctrl As Object
         Dim int_primaryKey As Integer = 0
-        str_zeilenposition = Short.Parse(Mid(Me.ActiveControl.Name, 9, 2))
-        str_zeilenpositionUnten = str_zeilenposition.ToString
+        short_zeilenposition = Short.Parse(Mid(Me.ActiveControl.Name, 9, 2))
+        str_zeilenpositionUnten = short_zeilenposition.ToString
         int_primaryKey = getPrimaryKey(Mid(Me.ActiveControl.Name, 6, 2))
 
         For Each Ctrl In Me.Controls
-            Dim int_zeilenpositionUnten As String = Mid(Ctrl.Name, 1, 10)
+            Dim str_labelName As String = Mid(Ctrl.Name, 1, 10)
             ' Same name scheme as the handler above, but for row + 1. For example, row 5 matches
             ' the label ending "06".
-            If int_zeilenpositionUnten = "lbl" & Mid(Me.ActiveControl.Name, 4, 5) & CInt(str_zeilenpositionUnten + 1).ToString.PadLeft(2, "0"c) Then
+            If str_labelName = "lbl" & Mid(Me.ActiveControl.Name, 4, 5) & CInt(str_zeilenpositionUnten + 1).ToString.PadLeft(2, "0"c) Then
                 colorDlg = New ColorDialog()
                 colorDlg.Color = Ctrl.BackColor
                 If colorDlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -328,7 +328,7 @@ Partial Public Class frmDruck
     '--------------------------
     ' Seite
     Private Sub gm_ItemMehrzeiligPage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles gm_ItemMehrzeiligPage.Click
-        Dim boolMultilinePage As String = "FALSE"
+        Dim str_MultilinePage As String = "FALSE"
         Dim ctrl As Object
         ' The Popup handler never sets this item, so this handler flips its own check mark.
         If gm_ItemMehrzeiligPage.Checked = True Then
@@ -346,10 +346,10 @@ Partial Public Class frmDruck
                 End If
             Next ctrl
             gm_ItemMehrzeiligPage.Checked = True
-            boolMultilinePage = "TRUE"
+            str_MultilinePage = "TRUE"
         End If
         ' Writes the literal TRUE or FALSE into every row of tblInfo.
-        DataCmd2.CommandText = "UPDATE tblInfo SET binaer_Mehrzeilig = " & boolMultilinePage & ""
+        DataCmd2.CommandText = "UPDATE tblInfo SET binaer_Mehrzeilig = " & str_MultilinePage & ""
         'UPDATE DB
         Try
             DataCon2.Open()

@@ -8,27 +8,27 @@ Partial Public Class frmDruck
     Inherits System.Windows.Forms.Form
 
     Private Sub ItemSeiteeinrichten_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ItemSeiteeinrichten.Click
-        Dim double_PrintMarginleftY As Double 'Margin left
-        Dim double_PrintMarginRightXneu As Double 'Margin right
-        Dim double_PrintMarginTopneu As Double 'Margin top
+        Dim double_PrintMarginLeft As Double 'Margin left
+        Dim double_PrintMarginRight As Double 'Margin right
+        Dim double_PrintMarginTop As Double 'Margin top
         Dim double_PrintMarginBottom As Double 'Margin bottom
         Dim margin_temp As Margins
 
         ' Margins are in hundredths of an inch. The dialog gets them scaled by 2.54, with a fixed
         ' offset added for left and top. Example: Left 100 becomes 100 * 2.54 + 66.46 = 320.46,
         ' and CInt makes it 320.
-        double_PrintMarginleftY = MyPrintForm.DefaultPageSettings.Margins.Left * 2.54 + 66.46
-        double_PrintMarginRightXneu = MyPrintForm.DefaultPageSettings.Margins.Right * 2.54
+        double_PrintMarginLeft = MyPrintForm.DefaultPageSettings.Margins.Left * 2.54 + 66.46
+        double_PrintMarginRight = MyPrintForm.DefaultPageSettings.Margins.Right * 2.54
         ' Top gets an offset of 130 after scaling, while right and bottom are only scaled.
         ' Example: Top 50 becomes 50 * 2.54 + 130 = 257.
-        double_PrintMarginTopneu = MyPrintForm.DefaultPageSettings.Margins.Top * 2.54 + 130
+        double_PrintMarginTop = MyPrintForm.DefaultPageSettings.Margins.Top * 2.54 + 130
         double_PrintMarginBottom = MyPrintForm.DefaultPageSettings.Margins.Bottom * 2.54
 
         margin_temp = MyPrintForm.DefaultPageSettings.Margins
         ' A new Margins object is assigned instead of changing the old one in place, so
         ' margin_temp still holds the previous values for the Cancel branch.
         MyPrintForm.DefaultPageSettings.Margins = _
-        New Margins(CInt(double_PrintMarginleftY), CInt(double_PrintMarginRightXneu), CInt(double_PrintMarginTopneu), CInt(double_PrintMarginBottom))
+        New Margins(CInt(double_PrintMarginLeft), CInt(double_PrintMarginRight), CInt(double_PrintMarginTop), CInt(double_PrintMarginBottom))
 
         If MyPageSetupDialog.ShowDialog = DialogResult.Cancel Then
             'Abbrechen: Alte Werte wiederherstellen

@@ -69,10 +69,10 @@ Partial Public Class frmDruck
 
 #Region "Eventhandler des Hauptfensters"
     Private Sub frmDruck_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim The_Int16_NumberOfTries As Int16
-        Dim bool_updateOfTheNewDBStructure As Boolean
+        Dim int16_NumberOfTries As Int16
+        Dim bool_separatorColumnFound As Boolean
         Dim bool_LoopControl As Boolean
-        The_Int16_NumberOfTries = 0
+        int16_NumberOfTries = 0
         Dim str_uniqueFileName As String
         str_uniqueFileName = ""
         bool_LoopControl = True
@@ -81,7 +81,7 @@ Partial Public Class frmDruck
         ' next number. If none opens, the program runs without a log.
         While bool_LoopControl
             'print-logging file
-            str_uniqueFileName = The_Int16_NumberOfTries.ToString.PadLeft(3, "0"c)
+            str_uniqueFileName = int16_NumberOfTries.ToString.PadLeft(3, "0"c)
             Try
                 ' Opened in append mode, so an existing log that can be opened is extended, not
                 ' replaced.
@@ -89,8 +89,8 @@ Partial Public Class frmDruck
                 ' Times in the log are UTC, not local time.
                 gm_logFile.WriteLine("This is the S-LabelCreator logging file from the : " & System.DateTime.UtcNow.ToString)
             Catch ex As Exception
-                The_Int16_NumberOfTries = CShort(The_Int16_NumberOfTries + 1)
-                If The_Int16_NumberOfTries > 999 Then
+                int16_NumberOfTries = CShort(int16_NumberOfTries + 1)
+                If int16_NumberOfTries > 999 Then
                     gm_logFile = System.IO.StreamWriter.Null
                     Exit While
                 End If
@@ -152,7 +152,7 @@ Partial Public Class frmDruck
 
         ' Any failure to read str_separator, not only a missing column, is treated as an older
         ' database structure and leads to the ALTER TABLE below.
-        bool_updateOfTheNewDBStructure = True
+        bool_separatorColumnFound = True
         Try
             Dim DataDrSta As System.Data.OleDb.OleDbDataReader
             frmStart.DataCmd.CommandText = "SELECT str_separator FROM tblInfo"
@@ -170,9 +170,9 @@ Partial Public Class frmDruck
             DataDrSta.Close()
         Catch ex As Exception
             frmStart.DataCon.Close()
-            bool_updateOfTheNewDBStructure = False
+            bool_separatorColumnFound = False
         End Try
-        If (bool_updateOfTheNewDBStructure = False) Then
+        If (bool_separatorColumnFound = False) Then
             Try
                 ' The new column is empty in existing rows. The ";" default is held only in
                 ' frmStart.g_str_Separator and is not written to tblInfo, so a later load finds
@@ -196,7 +196,7 @@ Partial Public Class frmDruck
         ' gm_str_Language stays unset and is passed on that way.
         read_LanguageMenueItems()
         read_ModulTypeMenueItems(gm_str_Language)
-        write_ModulTypeItemsToTheObjects(gm_str_Language)
+        write_MenueItemsToTheObjects(gm_str_Language)
         ' Margins take left, right, top and bottom in hundredths of an inch: 51 gives a 0.51 inch
         ' left margin and 67 a 0.67 inch top margin, with right and bottom at zero.
         MyPrintForm.DefaultPageSettings.Margins = New System.Drawing.Printing.Margins(51, 0, 67, 0)

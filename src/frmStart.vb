@@ -16,8 +16,8 @@ Public Class frmStart
         If g_int16_Labeltype = 2 Then
             MessageBox.Show("Coming soon!")
         Else
-            Dim FormName As New frmDruck
-            FormName.Show()
+            Dim druckform As New frmDruck
+            druckform.Show()
             ' The start form is hidden, not closed, once the print form is shown.
             Me.Visible = False
         End If
@@ -67,7 +67,7 @@ Public Class frmStart
     Public Sub read_ActualLanguage()
         'datenbank oeffnen, anstehende sprache auslesen
 
-        Dim boolError As Boolean = True
+        Dim boolReadOk As Boolean = True
 
         Try
             Me.DataCmd.CommandText = "SELECT str_actualLanguage FROM tblInfo"
@@ -92,12 +92,12 @@ Public Class frmStart
             ' The failure may come after Open, so the connection is closed here before the Open
             ' that adds the column.
             Me.DataCon.Close()
-            boolError = False
+            boolReadOk = False
         End Try
 
         ' False here means the first select failed. The column is then assumed to be missing, so
         ' it is added and English is used.
-        If boolError = False Then
+        If boolReadOk = False Then
             'versuche die spalte zu kreieren
             Try
                 Me.DataCmd.CommandText = "ALTER TABLE tblInfo ADD str_actualLanguage CHAR(20)"
