@@ -820,7 +820,7 @@ Partial Public Class frmDruck
     ''' and nothing is loaded.
     ''' </summary>
     Private Sub MenuItemOpenFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemOpenFile.Click
-        'saveFileDialog - gm_MenuItemSave_Click -
+        'saveFileDialog - MenuItemSave_Click -
         Dim dlgSave As SaveFileDialog = New SaveFileDialog()
         dlgSave.Filter = "Microsoft Access Database (*.mdb)|*.mdb"
         dlgSave.FilterIndex = 1
@@ -1022,7 +1022,7 @@ Partial Public Class frmDruck
     ''' </summary>
     Private Sub MenuItemClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemClose.Click
 
-        'saveFileDialog - gm_MenuItemSave_Click -
+        'saveFileDialog - MenuItemSave_Click -
         Dim dlgSave As SaveFileDialog = New SaveFileDialog()
         dlgSave.Filter = "Microsoft Access Database (*.mdb)|*.mdb"
         dlgSave.FilterIndex = 1

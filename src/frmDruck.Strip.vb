@@ -328,7 +328,7 @@ Partial Public Class frmDruck
                 .BorderStyle = BorderStyle.None
 
                 ' für das Ändern - Fonts-Properties
-                Dim style As FontStyle = Nothing
+                Dim style As FontStyle
                 ' The stored byte is used directly as FontStyle flags.
                 style = reader1.GetByte(5)
                 .Font = New Font(reader1.GetString(3), reader1.GetFloat(4), style)
