@@ -21,7 +21,6 @@ Partial Public Class frmDruck
         Dim dblOffset As Double = 0
         Dim bnlRand As Boolean = False
         Dim TopOffset As Double = 0
-        Dim Left_offset As Double = 0
 
         'temporary variables for grapping them out of the datatable
         Dim lint_AuswahlTop As Double
@@ -61,9 +60,8 @@ Partial Public Class frmDruck
         Dim int_GlobalPosition As Integer = 28 * (gm_int_page - 1) + Position
 
         '###################################
-        'Label top and left in pixels
+        'Label top in pixels
         TopOffset = getTopValue(Position)
-        Left_offset = getLeftValue(Position)
 
         'top of the next control, in pixels
         Dim double_Top As Double = TopOffset

@@ -100,39 +100,6 @@ Partial Public Class frmDruck
 
     End Function
 
-    ' Hier wird der Ankerpunkt pro Slot bestimmt
-    Function getLeftValue(ByVal int32_SlotNumber As Int32) As Int32
-
-        Dim int32_Slot_Left As Int32 = 0
-
-        ' Remainder 0 maps to the rightmost column (622) and 1 to the leftmost (8), with columns
-        ' about 102 px apart. E.g. slot 7 gives 622 and slot 8 gives 8. A negative input gives a
-        ' negative remainder and ends in Case Else with 0.
-        int32_Slot_Left = int32_SlotNumber Mod 7
-
-        Select Case int32_Slot_Left
-            Case 0
-                int32_Slot_Left = 622
-            Case 1
-                int32_Slot_Left = 8
-            Case 2
-                int32_Slot_Left = 111
-            Case 3
-                int32_Slot_Left = 213
-            Case 4
-                int32_Slot_Left = 315
-            Case 5
-                int32_Slot_Left = 418
-            Case 6
-                int32_Slot_Left = 520
-            Case Else
-                int32_Slot_Left = 0
-        End Select
-
-        Return int32_Slot_Left
-
-    End Function
-
     ' Hier wird für jeden Slot mein Objekte hinzugefügt
     Sub add_NewControl(ByVal ddlAuswahl As ComboBox)
 
